@@ -131,7 +131,7 @@ Partial Class Casualty_CANewRegistration
             token = GenerateToken(appDate, hfDoCode.Value, hfSessionCode.Value, hfmhcode.Value)
             _genfun.RunScript(Me, "SetDateFormat();", False)
 
-            RunScript("$('#RptRegistration_imgAdd').click();")
+            RunScript("$('#" & RptRegistration.Controls(RptRegistration.Controls.Count - 1).FindControl("imgAdd").ClientID & "').click();")
 
         Catch ex As Exception
             Dim genfun As New GenFunction

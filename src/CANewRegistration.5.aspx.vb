@@ -661,7 +661,7 @@ Partial Class Casualty_CANewRegistration
                 End If
             End If
             vis.VisitDate = DateTime.Now
-            vis.PatientNo = Request("pt_no")
+            vis.PatientNo = Request("ptno")
             vis.EmergencyVisit = OPtImedte.Checked
             vis.TriageCat = hdnTriage.Value
             vis.MLC = Me.chkMLC.Checked
@@ -888,6 +888,7 @@ Partial Class Casualty_CANewRegistration
                     _genfun.ConvertToDate(Me.txtRegDate.Value, billDate, "dd/MM/yyyy")
                     vis.VisitDate = billDate
                     vis.isseparatebill = hdnisseparate.Value
+                    bSavedVisit = caNewRegBal.SaveVisit(vis, True, _patientDto, lstTokenForNewRegstn, receiptHeaderDto, lsreceiptlist)
                     hdnrpcslno.Value = receiptHeaderDto.Rpc_SlNo
                 End If
                 If bSavedVisit Then

@@ -9,18 +9,6 @@ Namespace ASP
 Partial Public Class casualty_canewregistration_aspx
     Inherits Global.Casualty_CANewRegistration
 
-    Protected WithEvents UpdatePanel2 As Global.System.Web.UI.UpdatePanel
-
-    Protected WithEvents lblTotPayable As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents btnsearch As Global.System.Web.UI.HtmlControls.HtmlInputButton
-
-    Protected WithEvents btnRegistration As Global.System.Web.UI.HtmlControls.HtmlInputSubmit
-
-    Protected WithEvents btnRegClose As Global.System.Web.UI.HtmlControls.HtmlInputSubmit
-
-    Protected WithEvents btnadvsav As Global.System.Web.UI.HtmlControls.HtmlInputButton
-
     Private Sub __Render__control8(ByVal __w As HtmlTextWriter, ByVal parameterContainer As Control)
         Me.WriteUTF8ResourceString(__w, 49192, 511, True)
         parameterContainer.Controls(0).RenderControl(__w)
@@ -241,7 +229,6 @@ Partial Public Class casualty_canewregistration_aspx
         UpdatePanel2 = panel
         panel.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control8))
         panel.ID = "UpdatePanel2"
-        CType(panel, IAttributeAccessor).SetAttribute("style", "height:100%")
         __BuildControl__control105(panel.Triggers)
         Return panel
     End Function
