@@ -7,6 +7,7 @@ dotnet build src/App.vbproj -nologo -v q
 PORT=${PORT:-8080}
 SITE=$PWD/src
 CONF=$(mktemp -d)
+chmod 755 "$CONF"
 trap 'kill 0' EXIT
 cat > "$CONF/nginx.conf" <<NGINX
 daemon off;

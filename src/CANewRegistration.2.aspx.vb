@@ -241,10 +241,9 @@ Partial Class Casualty_CANewRegistration
 
                 RptRegistration.Controls(RptRegistration.Controls.Count - 1).Controls(0).FindControl("txtDoctor").Focus()
 
-                ' After a successful add the footer is hidden twice: by client script and by
-                ' making the server row invisible.
+                ' After a successful add the footer is hidden by client script; the row stays on
+                ' the server so that the page can show it again for the next line.
                 RunScript("HiderptFooter();", False)
-                CType(RptRegistration.Controls(RptRegistration.Controls.Count - 1).FindControl("trRptFooter"), HtmlTableRow).Visible = False
                 ' This is set only after a line has been added successfully.
                 ViewState("Added") = "Y"
 
