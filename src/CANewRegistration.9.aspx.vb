@@ -8,21 +8,25 @@ Partial Public Class Casualty_CANewRegistration
     Inherits System.Web.UI.Page
 
     ''' <summary>
-    ''' decimalCount is an instance field, so it is set on every request. The rest runs on the
-    ''' first load only: later postbacks keep the controls' values in their own state.
+    ''' decimalCount is an instance field, so it is set on every request: from the settings on the
+    ''' first load, from hdndecimalcount after. The rest runs on the first load only: later
+    ''' postbacks keep the controls' values in their own state.
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        decimalCount = 2
-        If IsPostBack Then Exit Sub
+        If IsPostBack Then
+            decimalCount = Val(hdndecimalcount.Value)
+            Exit Sub
+        End If
 
         Dim bll As New CANewRegistrationBLL
         hfmhcode.Value = Session("HoCode")
         hfuserCode.Value = Session("UserCode")
         hfoucode.Value = Session("CACounterCode")
         hfmenu.Value = IIf(Request("menu") = "V", "V", "R")
-        hdndecimalcount.Value = decimalCount
         Dim dtSettings As DataTable = bll.GetPatientRegistrationDetails()
         If dtSettings.Rows.Count > 0 Then
+            decimalCount = Val(dtSettings.Rows(0).Item("OPC_DECIMALS").ToString)
+            hdndecimalcount.Value = decimalCount
             hfopdcCode.Value = dtSettings.Rows(0).Item("OPDC_CODE").ToString
             hfBLCode.Value = dtSettings.Rows(0).Item("BL_CODE").ToString
             hfregpdcode.Value = dtSettings.Rows(0).Item("REG_PD_CODE").ToString

@@ -13,7 +13,6 @@ Public Class DataLayerTests
     Private ReadOnly registration As New CANewRegistrationBLL
 
     Public Sub New()
-        Mono.Data.Sqlite.SqliteConnection.ClearAllPools()
         File.Delete(SqlHelper.DatabasePath())
     End Sub
 

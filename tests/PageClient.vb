@@ -21,7 +21,6 @@ Public Class PageClient
 
     ''' <summary>Starts every test on a fresh copy of the seeded database: the site makes it again when it is missing.</summary>
     Public Shared Sub ResetDatabase()
-        SqliteConnection.ClearAllPools()
         File.Delete(DatabaseFile)
     End Sub
 

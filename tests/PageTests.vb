@@ -44,6 +44,15 @@ Public Class PageTests
     End Sub
 
     <Fact>
+    Public Sub AmountsTakeTheDecimalPlacesOfTheSettings()
+        PageClient.Query("UPDATE REG_SETTINGS SET OPC_DECIMALS = @p0", 3)
+        Dim page As New PageClient()
+        page.PickDoctor("Dr. Ravi Kumar", "D002")
+        Assert.Equal("300.000", page.Fields(page.Foot("txtConsultFee")))
+        Assert.Equal("150.000", page.Fields("txtRegRenewalAmt"))
+    End Sub
+
+    <Fact>
     Public Sub PickingASessionAddsTheLineWithRoomAndTokenAndTheTotal()
         Dim page As New PageClient()
         page.AddLine("Dr. Asha Menon", "D001", "MORNING")
