@@ -226,10 +226,9 @@ Partial Class Casualty_CANewRegistration
                 dr("DisAmount") = CType(rptdtl.FindControl("hidFootDisAmt"), HtmlInputHidden).Value
                 dr("pd_code") = CType(rptdtl.FindControl("hidfootpd_code"), HtmlInputHidden).Value
 
-                ' The row is added only when no row in dt already carries the DoCode held in
-                ' hdfFootDoctor. EditRow stores the edited row's DoCode there, so an edited row
-                ' already in dt is not added a second time.
-                If dt.Select("DoCode='" & CType(rptdtl.FindControl("hdfFootDoctor"), HtmlInputHidden).Value & "'").Count = 0 Then
+                ' The row is added only when it is a new one: an edited row is already in dt, even
+                ' when the edit picked another doctor, and is not added a second time.
+                If dr.RowState = DataRowState.Detached Then
                     dt.Rows.Add(dr)
                 End If
                 rptdtl = Nothing
@@ -265,7 +264,6 @@ Partial Class Casualty_CANewRegistration
                             CType(rptFooter.FindControl("hidFootDoCode"), HtmlInputHidden).Value = CType(RptRegistration.Items(i).FindControl("hidDoCode"), HtmlInputHidden).Value
                             ' hidFootDoCode holds whichever doctor is picked next, while
                             ' hdfFootDoctor keeps the DoCode the row had when editing began.
-                            ' AddRow uses the latter to decide whether to add a row.
                             CType(rptFooter.FindControl("hdfFootDoctor"), HtmlInputHidden).Value = CType(RptRegistration.Items(i).FindControl("hidDoCode"), HtmlInputHidden).Value
                             CType(rptFooter.FindControl("txtSession"), HtmlInputText).Value = CType(RptRegistration.Items(i).FindControl("hidSession"), HtmlInputHidden).Value
                             CType(rptFooter.FindControl("hidFootSession"), HtmlInputHidden).Value = CType(RptRegistration.Items(i).FindControl("hidSessionCode"), HtmlInputHidden).Value
@@ -361,13 +359,17 @@ Partial Class Casualty_CANewRegistration
                             dr("ConsultingRoom") = CType(.Items(i).FindControl("hidConsultingRoom"), HtmlInputHidden).Value
                             dr("ConRoomCode") = CType(.Items(i).FindControl("hidConRoomCode"), HtmlInputHidden).Value
                             dr("TimeOrToken") = CType(.Items(i).FindControl("hidTimeOrToken"), HtmlInputHidden).Value
-                            ' Fees are reformatted to decimalCount places. An empty or non-numeric
-                            ' fee throws, and because the Catch skips the rebind, the grid stays
-                            ' as it was posted.
+                            dr("Token") = CType(.Items(i).FindControl("hidToken"), HtmlInputHidden).Value
+                            ' Fees are reformatted to decimalCount places. AddRow does not require
+                            ' the advance and special fees, so an empty one counts as zero; a
+                            ' non-numeric fee throws, and because the Catch skips the rebind, the
+                            ' grid stays as it was posted.
                             dr("ConsultFee") = FormatNumber(CType(.Items(i).FindControl("hidConsultFee"), HtmlInputHidden).Value, Convert.ToInt32(decimalCount))
-                            dr("AdvFee") = FormatNumber(CType(.Items(i).FindControl("hidAdvFee"), HtmlInputHidden).Value, Convert.ToInt32(decimalCount))
-                            dr("SpecialFee") = FormatNumber(CType(.Items(i).FindControl("hidSpecialFee"), HtmlInputHidden).Value, Convert.ToInt32(decimalCount))
+                            dr("AdvFee") = FormatNumber(IIf(CType(.Items(i).FindControl("hidAdvFee"), HtmlInputHidden).Value = "", "0", CType(.Items(i).FindControl("hidAdvFee"), HtmlInputHidden).Value), Convert.ToInt32(decimalCount))
+                            dr("SpecialFee") = FormatNumber(IIf(CType(.Items(i).FindControl("hidSpecialFee"), HtmlInputHidden).Value = "", "0", CType(.Items(i).FindControl("hidSpecialFee"), HtmlInputHidden).Value), Convert.ToInt32(decimalCount))
                             dr("Amount") = FormatNumber(CType(.Items(i).FindControl("hidAmount"), HtmlInputHidden).Value, Convert.ToInt32(decimalCount))
+                            dr("DisPerc") = CType(.Items(i).FindControl("hidDisPerc"), HtmlInputHidden).Value
+                            dr("DisAmount") = CType(.Items(i).FindControl("hidDisAmt"), HtmlInputHidden).Value
                             dr("pd_code") = CType(.Items(i).FindControl("hidpd_code"), HtmlInputHidden).Value
                             dr("Saved") = CType(.Items(i).FindControl("hidSavd"), HtmlInputHidden).Value
                             dr("Edited") = CType(.Items(i).FindControl("hidEditd"), HtmlInputHidden).Value
@@ -424,10 +426,11 @@ Partial Class Casualty_CANewRegistration
             genFun.RunScript(Me, "SetDateFormat();" & "ShowMandatory($('#hfmenu').val());", False)
 
         Catch ex As Exception
-            ' Exceptions are logged with the method name and request URL and are not rethrown. No
-            ' message is shown to the user.
+            ' Exceptions are logged with the method name and request URL and are not rethrown; the
+            ' user is shown the error.
             Dim genFun As GenFunction
             genFun = New GenFunction
+            genFun.RunScript(Me, "ShowError('Error','" & HttpUtility.JavaScriptStringEncode(ex.Message) & "');", False)
             genFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
 
         End Try

@@ -24,7 +24,11 @@ Partial Class Casualty_CANewRegistration
         If dtNonCon.Rows.Count > 0 Then
             Dim nonConsultDays As String = dtNonCon.Rows(0).Item("DOC_NONCON").ToString
             Dim weekDayList() As String = nonConsultDays.Split(" ")
-            Dim currentDay As String = DateTime.Now.DayOfWeek.ToString
+            ' The day checked is that of the visit date picked with the doctor (hfDocDate), today
+            ' when none is given.
+            Dim docDate As DateTime = DateTime.Now
+            _genfun.ConvertToDate(hfDocDate.Value, docDate, "dd/MM/yyyy")
+            Dim currentDay As String = docDate.DayOfWeek.ToString
             tmpData = Array.Find(weekDayList, Function(dayName) dayName = currentDay)
         End If
         If tmpData <> Nothing Then

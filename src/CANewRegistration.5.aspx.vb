@@ -205,7 +205,7 @@ Partial Class Casualty_CANewRegistration
                     aasRecceiptDtoAddNew1.sessioncode = DirectCast(rptControl.Items(0).FindControl("hidSessionCode"), HtmlControls.HtmlInputHidden).Value
                     aasRecceiptDtoAddNew1.tokenno = DirectCast(rptControl.Items(0).FindControl("hidToken"), HtmlControls.HtmlInputHidden).Value
 
-                    aasRecceiptDto.roomcode = DirectCast(rptControl.Items(0).FindControl("hidConRoomCode"), HtmlControls.HtmlInputHidden).Value
+                    aasRecceiptDtoAddNew1.roomcode = DirectCast(rptControl.Items(0).FindControl("hidConRoomCode"), HtmlControls.HtmlInputHidden).Value
                     vis.DoctorCode = DirectCast(rptControl.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
 
                     receiptHeaderDto.Do_Code = DirectCast(rptControl.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
@@ -292,11 +292,11 @@ Partial Class Casualty_CANewRegistration
 
                     specialseRecceiptDtoAddNew2.Rpn_GroAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidConsultFee"), HtmlControls.HtmlInputHidden)).Value)
                     decTotalAmtAllReceipts = decTotalAmtAllReceipts + Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidConsultFee"), HtmlControls.HtmlInputHidden)).Value)
-                    specialseRecceiptDtoAddNew2.Rpn_DisPerc = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(0).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(0).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value))
-                    specialseRecceiptDtoAddNew2.Rpn_DisAmt = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
-                    decTotalDiscAllReceipts = decTotalDiscAllReceipts + Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
-                    specialseRecceiptDtoAddNew2.Rpn_NetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidConsultFee"), HtmlControls.HtmlInputHidden)).Value) + Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
-                    decTotalNetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidConsultFee"), HtmlControls.HtmlInputHidden)).Value) + Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                    specialseRecceiptDtoAddNew2.Rpn_DisPerc = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value))
+                    specialseRecceiptDtoAddNew2.Rpn_DisAmt = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                    decTotalDiscAllReceipts = decTotalDiscAllReceipts + Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                    specialseRecceiptDtoAddNew2.Rpn_NetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidConsultFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                    decTotalNetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidConsultFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
                     specialseRecceiptDtoAddNew2.Rpn_Refund = FormatNumber("0", decimalCount)
                     specialseRecceiptDtoAddNew2.Rpc_Cancel = "N"
 
@@ -347,7 +347,7 @@ Partial Class Casualty_CANewRegistration
                     counter = counter + 1
 
 
-                    If Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value) > 0 Then
+                    If Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value)) > 0 Then
 
                         aasRecceiptDtoAddNew1 = New CANewRegReceiptDto()
                         aasRecceiptDtoAddNew1.slno = counter + 1
@@ -379,11 +379,11 @@ Partial Class Casualty_CANewRegistration
 
                         aasRecceiptDtoAddNew1.Rpn_GroAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value)
                         decTotalAmtAllReceipts = decTotalAmtAllReceipts + Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value)
-                        aasRecceiptDtoAddNew1.Rpn_DisPerc = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(0).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(0).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value))
-                        aasRecceiptDtoAddNew1.Rpn_DisAmt = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
-                        decTotalDiscAllReceipts = decTotalDiscAllReceipts + Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
-                        aasRecceiptDtoAddNew1.Rpn_NetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value) + Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
-                        decTotalNetAmt = decTotalNetAmt + (Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value) + Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(0).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value)))
+                        aasRecceiptDtoAddNew1.Rpn_DisPerc = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value))
+                        aasRecceiptDtoAddNew1.Rpn_DisAmt = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                        decTotalDiscAllReceipts = decTotalDiscAllReceipts + Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                        aasRecceiptDtoAddNew1.Rpn_NetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                        decTotalNetAmt = decTotalNetAmt + (Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value)))
                         aasRecceiptDtoAddNew1.Rpn_Refund = FormatNumber("0", decimalCount)
                         aasRecceiptDtoAddNew1.Rpc_Cancel = "N"
 
@@ -437,7 +437,7 @@ Partial Class Casualty_CANewRegistration
                         counter = counter + 1
                     End If
 
-                    If Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value) > 0 Then
+                    If Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value)) > 0 Then
 
                         aasRecceiptDtoAddNew2 = New CANewRegReceiptDto()
                         aasRecceiptDtoAddNew2.slno = counter + 1
@@ -455,7 +455,7 @@ Partial Class Casualty_CANewRegistration
                         aasRecceiptDtoAddNew2.Do_Code = DirectCast(rptControlCon.Items(ili).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
                         aasRecceiptDtoAddNew2.sessioncode = DirectCast(rptControlCon.Items(ili).FindControl("hidSessionCode"), HtmlControls.HtmlInputHidden).Value
                         aasRecceiptDtoAddNew2.tokenno = DirectCast(rptControlCon.Items(ili).FindControl("hidToken"), HtmlControls.HtmlInputHidden).Value
-                        aasRecceiptDto.roomcode = DirectCast(rptControlCon.Items(0).FindControl("hidConRoomCode"), HtmlControls.HtmlInputHidden).Value
+                        aasRecceiptDtoAddNew2.roomcode = DirectCast(rptControlCon.Items(ili).FindControl("hidConRoomCode"), HtmlControls.HtmlInputHidden).Value
 
                         vis.DoctorCode = DirectCast(rptControlCon.Items(ili).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
 
@@ -472,11 +472,11 @@ Partial Class Casualty_CANewRegistration
 
                         aasRecceiptDtoAddNew2.Rpn_GroAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value)
                         decTotalAmtAllReceipts = decTotalAmtAllReceipts + Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value)
-                        aasRecceiptDtoAddNew2.Rpn_DisPerc = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(0).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(0).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value))
+                        aasRecceiptDtoAddNew2.Rpn_DisPerc = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value))
                         aasRecceiptDtoAddNew2.Rpn_DisAmt = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
                         decTotalDiscAllReceipts = decTotalDiscAllReceipts + Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
-                        aasRecceiptDtoAddNew2.Rpn_NetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value) + Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
-                        decTotalNetAmt = decTotalNetAmt + (Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value) + Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value)))
+                        aasRecceiptDtoAddNew2.Rpn_NetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                        decTotalNetAmt = decTotalNetAmt + (Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value)))
                         aasRecceiptDtoAddNew2.Rpn_Refund = FormatNumber("0", decimalCount)
                         aasRecceiptDtoAddNew2.Rpc_Cancel = "N"
 
@@ -569,7 +569,7 @@ Partial Class Casualty_CANewRegistration
                     specreceipt.Rpn_DisAmt = Convert.ToDecimal(IIf((DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
                     decTotalDiscAllReceipts = decTotalDiscAllReceipts + Convert.ToDecimal(IIf((DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
                     specreceipt.Rpn_NetAmt = FormatNumber(Convert.ToDecimal((specreceipt.Rpn_GroAmt - specreceipt.Rpn_DisAmt)), decimalCount, , , TriState.False).ToString.Replace(",", "")
-                    decTotalNetAmt = Convert.ToDecimal((DirectCast(rptControl1.Items(i).FindControl("hidAmount"), HtmlControls.HtmlInputHidden)).Value) + Convert.ToDecimal(IIf((DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                    decTotalNetAmt = Convert.ToDecimal((DirectCast(rptControl1.Items(i).FindControl("hidAmount"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
                     specreceipt.Rpn_Refund = FormatNumber("0", decimalCount)
                     specreceipt.Rpc_Cancel = "N"
 
@@ -837,6 +837,7 @@ Partial Class Casualty_CANewRegistration
                 If Not IsNothing(_patientDto) Then
                     If hidNewIns.Value = "Y" Then
                         _patientDto = GetPatientDto()
+                        If IsNothing(_patientDto) Then Return False
                         vis.NewInsurance = True
                         vis.PatientNo = _patientDto.PtNo
                         _patientDto.ptnTotal = receiptHeaderDto.Rpn_CollectedCash
@@ -877,6 +878,7 @@ Partial Class Casualty_CANewRegistration
                     _genfun.ConvertToDate(Me.txtRegDate.Value, billDate, "dd/MM/yyyy")
                     vis.VisitDate = billDate
                     vis.isseparatebill = hdnisseparate.Value
+                    bSavedVisit = caNewRegBal.SaveVisit(vis, True, _patientDto, lstTokenForNewRegstn, receiptHeaderDto, lsreceiptlist)
                     hdnrpcslno.Value = receiptHeaderDto.Rpc_SlNo
                 Else
                     receiptHeaderDto.Rpd_ChqDate = dateString
@@ -901,6 +903,7 @@ Partial Class Casualty_CANewRegistration
                 End If
 
             End If
+            If Not bSavedVisit Then Return False
             vis = Nothing
             receiptHeaderDto = Nothing
 

@@ -214,9 +214,8 @@ Partial Public Class Casualty_CANewRegistration
 
             For i As Integer = 0 To RptRegistration.Items.Count - 1
                 ' CheckVisit results are summed over every doctor row, so one positive count for
-                ' any doctor blocks the whole save. The doctor code comes from each row, but the
-                ' session code is always read from row 0.
-                PatID = PatID + clsPat.CheckVisit(txtPatientID.Value, CType(RptRegistration.Items(i).FindControl("hidDoCode"), HtmlInputHidden).Value, CType(RptRegistration.Items(0).FindControl("hidSessionCode"), HtmlInputHidden).Value, billDate, Session("HoCode"))
+                ' any doctor blocks the whole save. The doctor and session codes come from each row.
+                PatID = PatID + clsPat.CheckVisit(txtPatientID.Value, CType(RptRegistration.Items(i).FindControl("hidDoCode"), HtmlInputHidden).Value, CType(RptRegistration.Items(i).FindControl("hidSessionCode"), HtmlInputHidden).Value, billDate, Session("HoCode"))
 
                 Dim strvisitStatus As String = ""
                 ' hdnvisitcount is only ever set to "1" here and is never cleared, so one "Y"
@@ -366,8 +365,8 @@ Partial Public Class Casualty_CANewRegistration
 
 #Region " Private Methods "
     ''' <summary>
-    ''' Returns Nothing when first name, gender or DOB is invalid, or when any step throws. Callers
-    ''' must check for Nothing before using the result.
+    ''' Returns Nothing, after showing why, when first name, gender or DOB is invalid, or when any
+    ''' step throws. Callers must check for Nothing before using the result.
     ''' </summary>
     Private Function GetPatientDto() As Core.CANewRegPatientDto
         Dim clsPatientBll As New Domain.PatientBLL
@@ -487,7 +486,7 @@ Partial Public Class Casualty_CANewRegistration
             ' becomes "150.00".
             patient.ptnTotal = FormatNumber(lblTotPayable.InnerText, 2)
 
-            patient.ptnRegFee = FormatNumber(txtRegRenewalAmt.Value, 2)
+            patient.ptnRegFee = FormatNumber(Val(txtRegRenewalAmt.Value), 2)
             patient.PtNo = txtPatientID.Value
             ' If the session has lost UserCode, this throws and the method returns Nothing through
             ' the Catch.
@@ -536,6 +535,7 @@ Partial Public Class Casualty_CANewRegistration
 
         Catch ex As Exception
 
+            RunScript("ShowError('Error','" & HttpUtility.JavaScriptStringEncode(ex.Message) & "');", False)
             Dim logGenFun As New GenFunction
             logGenFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
 
@@ -625,16 +625,18 @@ Partial Public Class Casualty_CANewRegistration
     End Sub
 
     ''' <summary>
-    ''' Sets gender from the chosen title's SAC_SEX. Unlike ClearPatientDetails, this expects at
-    ''' least one salutation row to come back.
+    ''' Sets gender from the chosen title's SAC_SEX. As in ClearPatientDetails, gender keeps its
+    ''' value when no salutation row comes back.
     ''' </summary>
     Protected Sub btSex_ServerClick(sender As Object, e As EventArgs) Handles btSex.ServerClick
         Dim dtGenCode As DataTable = New DataTable()
         Dim strgender As String = ""
         Dim clsBilling As Domain.CANewRegistrationBLL = New Domain.CANewRegistrationBLL
         dtGenCode = clsBilling.GetSalutationForRegistration(cmbtitle.SelectedValue)
-        strgender = dtGenCode.Rows(0).Item("SAC_SEX").ToString()
-        cmbGender.SelectedValue = strgender
+        If (dtGenCode.Rows.Count > 0) Then
+            strgender = dtGenCode.Rows(0).Item("SAC_SEX").ToString()
+            cmbGender.SelectedValue = strgender
+        End If
         _genfun.RunScript(Me, "SetDateFormat();", False)
         txtFirstName.Focus()
     End Sub

@@ -135,7 +135,9 @@ Partial Class Casualty_CANewRegistration
                 ' not throw. A conversion that fails on DBNull, such as CDate, must stay in an If
                 ' block as with PTD_DATE.
                 txtSurname.Value = IIf(IsDBNull(dtPatient.Rows(0)("PtLastName")), "", dtPatient.Rows(0)("PtLastName"))
-                cmbtitle.Text = IIf(IsDBNull(dtPatient.Rows(0)("PTC_TITLE")), "", dtPatient.Rows(0)("PTC_TITLE"))
+                ' The lists are set by index: a code that is not in a list selects nothing, where
+                ' setting SelectedValue would throw and leave the rest of the form unfilled.
+                cmbtitle.SelectedIndex = cmbtitle.Items.IndexOf(cmbtitle.Items.FindByValue(IIf(IsDBNull(dtPatient.Rows(0)("PTC_TITLE")), "", dtPatient.Rows(0)("PTC_TITLE"))))
                 If IsDBNull(dtPatient.Rows(0)("PTD_DOB")) Then
                     ' Without a date of birth the stored age parts are shown, defaulting to "00".
                     ' DobCalc then works client-side from the age fields. Otherwise SetAge works
@@ -150,8 +152,8 @@ Partial Class Casualty_CANewRegistration
                     RunScript("SetAge('" & txtDOB.Value.Trim() & "');", True)
                 End If
                 txtBillNo.Value = dtPatient.Rows(0)("RP_NO").ToString()
-                cmbPatientType.SelectedValue = IIf(IsDBNull(dtPatient.Rows(0)("PT_CODE")), "", dtPatient.Rows(0)("PT_CODE"))     'patient type
-                cmbPaymentType.SelectedValue = IIf(IsDBNull(dtPatient.Rows(0)("PTC_TYPE")), "", dtPatient.Rows(0)("PTC_TYPE"))      'payment type
+                cmbPatientType.SelectedIndex = cmbPatientType.Items.IndexOf(cmbPatientType.Items.FindByValue(IIf(IsDBNull(dtPatient.Rows(0)("PT_CODE")), "", dtPatient.Rows(0)("PT_CODE"))))     'patient type
+                cmbPaymentType.SelectedIndex = cmbPaymentType.Items.IndexOf(cmbPaymentType.Items.FindByValue(IIf(IsDBNull(dtPatient.Rows(0)("PTC_TYPE")), "", dtPatient.Rows(0)("PTC_TYPE"))))      'payment type
                 txtAdd1.Value = IIf(IsDBNull(dtPatient.Rows(0)("PTC_LOADD1")), "", dtPatient.Rows(0)("PTC_LOADD1"))                  'address
                 txtMobile.Value = IIf(IsDBNull(dtPatient.Rows(0)("PTC_MOBILE")), "", dtPatient.Rows(0)("PTC_MOBILE"))              'mob no
                 txtHomePhone.Value = IIf(IsDBNull(dtPatient.Rows(0)("PTC_LOPHONE")), "", dtPatient.Rows(0)("PTC_LOPHONE"))         'phone no
@@ -189,13 +191,13 @@ Partial Class Casualty_CANewRegistration
                 txtschemval.Value = dtPatient.Rows(0)("SCC_DESC").ToString()
                 If IsDBNull(dtPatient.Rows(0)("SalutationCode")) Then
                 Else
-                    ' This runs after cmbtitle.Text is set from PTC_TITLE, so a non-null
+                    ' This runs after cmbtitle is set from PTC_TITLE, so a non-null
                     ' SalutationCode takes precedence.
-                    cmbtitle.SelectedValue = dtPatient.Rows(0)("SalutationCode")
+                    cmbtitle.SelectedIndex = cmbtitle.Items.IndexOf(cmbtitle.Items.FindByValue(dtPatient.Rows(0)("SalutationCode")))
                 End If
                 If IsDBNull(dtPatient.Rows(0)("PTC_SEX")) Then
                 Else
-                    cmbGender.SelectedValue = dtPatient.Rows(0)("PTC_SEX")
+                    cmbGender.SelectedIndex = cmbGender.Items.IndexOf(cmbGender.Items.FindByValue(dtPatient.Rows(0)("PTC_SEX")))
                 End If
             End If
         Catch ex As Exception
@@ -208,6 +210,7 @@ Partial Class Casualty_CANewRegistration
         Dim _new = New CANewRegistrationBLL()
         Try
             _patientDto = GetPatientDto()
+            If IsNothing(_patientDto) Then Exit Sub
             If _new.UpdatePatDemography(_patientDto) = True Then
                 RunScript("ShowSuccess('Data updated successfully');", False)
                 ' The form is cleared only after a successful save, so a failed save keeps the
@@ -223,6 +226,7 @@ Partial Class Casualty_CANewRegistration
                 RunScript("ShowError('Error','Failed to save');", False)
             End If
         Catch ex As Exception
+            RunScript("ShowError('Error','Failed to save');", False)
             _genfun.AddToLogFile("Method : " & MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub

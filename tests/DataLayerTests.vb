@@ -23,7 +23,7 @@ Public Class DataLayerTests
     Private Function Save(ByVal ptNo As String, ByVal isNewPatient As Boolean, ByVal visitLines As List(Of CANewRegReceiptDto)) As CANewRegReceiptDto
         Dim header As New CANewRegReceiptDto With {.Pt_No = ptNo, .Rpd_Date = Date.Now, .Rpc_FinYear = "2026-2027", .Rpn_GroAmt = 300, .Mh_Code = "MH01"}
         Dim patient As New CANewRegPatientDto With {.PtNo = ptNo, .PtFirstName = "ANIL", .PtGender = "M", .PtDate = Date.Today, .ptnRegFee = "100.00"}
-        Dim visit As New CANewRegVisitDto With {.PatientNo = ptNo, .VisitDate = Date.Today, .TriageCat = "I"}
+        Dim visit As New CANewRegVisitDto With {.pt_No = ptNo, .VisitDate = Date.Today, .TriageCat = "I"}
         Assert.True(registration.SaveVisit(visit, isNewPatient, patient, New List(Of CANewRegReceiptDto) From {Line("RG", "D001", "2", 100), Line("CN", "D001", "2", 200)}, header, visitLines))
         Return header
     End Function

@@ -76,16 +76,32 @@ Public Class PageTests
         page.PickSession("EVENING")
         Assert.Equal({"D001", "D002"}, page.Lines("hidDoCode"))
         Assert.Equal({"EVENING", "MORNING"}, page.Lines("hidSessionCode"))
+
+        page = New PageClient()
+        page.AddLine("Dr. Asha Menon", "D001", "MORNING")
+        page.ClickImage("ImageButton1", 0)
+        page.AddLine("Dr. Ravi Kumar", "D002", "MORNING")
+        Assert.Equal({"D002"}, page.Lines("hidDoCode"))
     End Sub
 
     <Fact>
     Public Sub DeletingALineRemovesItAndItsAmount()
         Dim page As New PageClient()
-        page.AddLine("Dr. Asha Menon", "D001", "MORNING")
+        page.PickDoctor("Dr. Asha Menon", "D001")
+        page.Fields(page.Foot("txtAdvFee")) = ""
+        page.Fields(page.Foot("txtSpecialFee")) = ""
+        page.PickSession("MORNING")
         page.AddLine("Dr. Ravi Kumar", "D002", "MORNING")
         page.ClickImage("imgDelete", 1)
         Assert.Equal({"D001"}, page.Lines("hidDoCode"))
+        Assert.Equal({"2"}, page.Lines("hidToken"))
+        Assert.Equal({"0.00"}, page.Lines("hidDisPerc"))
         Assert.Equal("300.00", page.TotalPayable)
+
+        page.FillPatient("DEVI")
+        page.Save()
+        Assert.Contains("ShowSuccess();", page.Page)
+        Assert.Equal({"D001 2"}, PageClient.Query("SELECT DO_CODE || ' ' || VSN_TOKEN FROM VISIT WHERE PT_NO = @p0", "CA000003"))
     End Sub
 
     <Fact>
@@ -107,6 +123,10 @@ Public Class PageTests
         page = New PageClient()
         page.PickDoctor("Dr. Meera Nair", "D003")
         Assert.Contains("ShowError('Warning','Non Consulting Days');", page.Page)
+        page.Fields("txtRegDate") = Date.Today.AddDays(1).ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
+        page.PickDoctor("Dr. Meera Nair", "D003")
+        Assert.DoesNotContain("Non Consulting Days", page.Page)
+        Assert.Equal("250.00", page.Fields(page.Foot("txtConsultFee")))
 
         page = New PageClient()
         page.AddLine("Dr. John Mathew", "D004", "MORNING")
@@ -172,6 +192,11 @@ Public Class PageTests
         page.Fields("txtDOB") = ""
         page.Save()
         Assert.Contains("ShowError('Warning','Date of Birth cannot be empty.');", page.Page)
+
+        page.Fields("txtDOB") = "31/02/1990"
+        page.Save()
+        Assert.Contains("ShowError('Warning','Enter Valid Date of Birth in DD/MM/YYYY Format');", page.Page)
+        Assert.Equal("CHANDRAN", page.Fields("txtFirstName"))
 
         page = New PageClient()
         page.FillPatient("CHANDRAN")
@@ -253,6 +278,12 @@ Public Class PageTests
         Assert.Contains("ShowSuccess('Data updated successfully');", page.Page)
         Assert.Equal("", page.Fields("txtFirstName"))
         Assert.Equal({"KURUP"}, PageClient.Query("SELECT PTLASTNAME FROM PATIENT WHERE PT_NO = @p0", "CA000001"))
+
+        PageClient.Query("UPDATE PATIENT SET PTN_REGFEE = NULL WHERE PT_NO = @p0", "CA000002")
+        page = New PageClient("?ptno=CA000002")
+        page.Fields("txtSurname") = "NAIR"
+        page.Save()
+        Assert.Equal({"NAIR"}, PageClient.Query("SELECT PTLASTNAME FROM PATIENT WHERE PT_NO = @p0", "CA000002"))
     End Sub
 
     <Fact>
@@ -268,6 +299,14 @@ Public Class PageTests
         Assert.Equal({"2"}, PageClient.Query("SELECT COUNT(*) FROM PATIENT"))
         Assert.Equal({"D002"}, PageClient.Query("SELECT DO_CODE FROM VISIT WHERE PT_NO = @p0", "CA000002"))
         Assert.Equal({"375"}, PageClient.Query("SELECT RPN_GROAMT FROM RECEIPT WHERE PT_NO = @p0", "CA000002"))
+
+        page.Fields("txtPatientID") = "CA000002"
+        page.Fields("txtDOB") = "02/11/1975"
+        page.Fields("txtMobile") = "9847000002"
+        page.AddLine("Dr. Asha Menon", "D001", "MORNING")
+        page.Save()
+        Assert.Contains("ShowSuccess();", page.Page)
+        Assert.Equal({"D002", "D001"}, PageClient.Query("SELECT DO_CODE FROM VISIT WHERE PT_NO = @p0 ORDER BY VSC_SLNO", "CA000002"))
     End Sub
 
     <Theory>

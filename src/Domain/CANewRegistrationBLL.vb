@@ -107,7 +107,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         ''' <summary>
         ''' Writes in one transaction the new patient (when isNew and the number is not yet taken),
         ''' the numbered receipt header (setting header.Rpc_SlNo), its lines, and one visit per
-        ''' doctor line that is not removed.
+        ''' doctor line that is not removed, for the patient number on the form (vis.pt_No).
         ''' </summary>
         Public Function SaveVisit(ByVal vis As CANewRegVisitDto, ByVal isNew As Boolean, ByVal patient As CANewRegPatientDto, ByVal receiptLines As List(Of CANewRegReceiptDto),
                                   ByVal header As CANewRegReceiptDto, ByVal visitLines As List(Of CANewRegReceiptDto)) As Boolean
@@ -147,7 +147,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                     run("INSERT INTO VISIT (PT_NO, VSD_DATE, DO_CODE, SE_CODE, VSN_TOKEN, CRC_CODE, VSC_TRIAGE, VSC_MLC, VSC_EMERGENCY, VSC_WHOBROUGHT, VSC_TYPE, " &
                         "SC_CODE, MH_CODE, US_CODE, CN_CODE, VSC_MODULE, VSC_STATUS, RPC_SLNO) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, " &
                         "@p12, @p13, @p14, @p15, 'O', @p16)",
-                        {vis.PatientNo, SqlHelper.ToSqlDate(vis.VisitDate), line.Do_Code, line.sessioncode, line.tokenno, line.roomcode, vis.TriageCat,
+                        {vis.pt_No, SqlHelper.ToSqlDate(vis.VisitDate), line.Do_Code, line.sessioncode, line.tokenno, line.roomcode, vis.TriageCat,
                          If(vis.MLC, "Y", "N"), If(vis.EmergencyVisit, "Y", "N"), vis.VSC_WHOBROUGHT, vis.vsc_Type, vis.SchemeCode, line.Mh_Code, vis.UserCode,
                          vis.cn_Code, vis.vsc_Module, slNo})
                 Next
