@@ -282,20 +282,22 @@ Partial Class Casualty_CANewRegistration
             Dim renewaltable As DataTable = regbal.GetDoctorFeeForRenewal(hfDoCode.Value)
             Dim OpFeedt As New DataTable
             OpFeedt = regbal.GetOPFeeDetails(hfmhcode.Value)
-            If OpFeedt.Rows(0).Item("opn_regfee").ToString() <> "" Then
+            If OpFeedt.Rows.Count > 0 Then
+                If OpFeedt.Rows(0).Item("opn_regfee").ToString() <> "" Then
 
-                regFee = Convert.ToDecimal(OpFeedt.Rows(0).Item("opn_regfee").ToString())
+                    regFee = Convert.ToDecimal(OpFeedt.Rows(0).Item("opn_regfee").ToString())
 
-            End If
-            If OpFeedt.Rows(0).Item("opn_splfee").ToString() <> "" Then
+                End If
+                If OpFeedt.Rows(0).Item("opn_splfee").ToString() <> "" Then
 
-                splFee = Convert.ToDecimal(OpFeedt.Rows(0).Item("opn_splfee").ToString())
+                    splFee = Convert.ToDecimal(OpFeedt.Rows(0).Item("opn_splfee").ToString())
 
-            End If
-            If OpFeedt.Rows(0).Item("opn_advfee").ToString() <> "" Then
+                End If
+                If OpFeedt.Rows(0).Item("opn_advfee").ToString() <> "" Then
 
-                advFee = Convert.ToDecimal(OpFeedt.Rows(0).Item("opn_advfee").ToString())
+                    advFee = Convert.ToDecimal(OpFeedt.Rows(0).Item("opn_advfee").ToString())
 
+                End If
             End If
 
             If renewaltable.Rows.Count > 0 Then

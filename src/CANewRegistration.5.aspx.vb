@@ -727,20 +727,18 @@ Partial Class Casualty_CANewRegistration
 
             dtOPFees = caNewRegBal.GetOPFeeDetails(Me.hfmhcode.Value)
 
-            If Not dtOPFees.Rows(0).Item("opn_regfee").ToString = "" Then
-                lopbappoint = CDec(dtOPFees.Rows(0).Item("opn_regfee").ToString)
-            End If
-
-            If Not dtOPFees.Rows(0).Item("opn_splfee").ToString = "" Then
-                lsregfee = CDec(dtOPFees.Rows(0).Item("opn_splfee").ToString)
-            End If
-
-            If Not dtOPFees.Rows(0).Item("opn_advfee").ToString = "" Then
-                lsadvfee = CDec(dtOPFees.Rows(0).Item("opn_advfee").ToString)
-            End If
-
             If dtOPFees.Rows.Count > 0 Then
+                If Not dtOPFees.Rows(0).Item("opn_regfee").ToString = "" Then
+                    lopbappoint = CDec(dtOPFees.Rows(0).Item("opn_regfee").ToString)
+                End If
 
+                If Not dtOPFees.Rows(0).Item("opn_splfee").ToString = "" Then
+                    lsregfee = CDec(dtOPFees.Rows(0).Item("opn_splfee").ToString)
+                End If
+
+                If Not dtOPFees.Rows(0).Item("opn_advfee").ToString = "" Then
+                    lsadvfee = CDec(dtOPFees.Rows(0).Item("opn_advfee").ToString)
+                End If
             End If
 
             receiptHeaderDto.Rpc_CollPrint = "Y"

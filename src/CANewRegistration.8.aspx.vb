@@ -39,13 +39,14 @@ Partial Class Casualty_CANewRegistration
                 ViewState("Mandatory") = mdtMandatoryTable
 
                 ' Each field is marked twice: by a registered jQuery script and by the server-side
-                ' class attribute. Attributes.Add("class", ...) replaces the whole class value.
+                ' class attribute. Attributes.Add("class", ...) replaces the whole class value, so a
+                ' field that is not mandatory is given its markup's classes back.
                 If mdtMandatoryTable.Select("[MDC_SCREEN]='REGISTRATION' AND [MDC_FIELD]='PTC_NATIONALITY'").Count > 0 Then
                     _genfun.RunScript(Me, "$('#txtNationality').addClass('Mandatory');", True)
                     Me.txtNationality.Attributes.Add("class", "Mandatory")
                 Else
                     _genfun.RunScript(Me, "$('#txtNationality').removeClass('Mandatory');", True)
-                    Me.txtNationality.Attributes.Remove("Mandatory")
+                    Me.txtNationality.Attributes.Add("class", "clsDictList NewText")
                 End If
 
                 If mdtMandatoryTable.Select("[MDC_SCREEN]='REGISTRATION' AND [MDC_FIELD]='LASTNAME'").Count > 0 Then
@@ -55,7 +56,7 @@ Partial Class Casualty_CANewRegistration
                     Me.txtSurname.Attributes.Add("class", "NewText AlphabetsOnly Mandatory")
                 Else
                     _genfun.RunScript(Me, "$('#txtSurname').removeClass('Mandatory');", True)
-                    Me.txtSurname.Attributes.Remove("Mandatory")
+                    Me.txtSurname.Attributes.Add("class", "NewText")
                 End If
 
                 ' The city box is driven by the PTC_WORKDTCODE setting, not by a city field code.
@@ -64,7 +65,7 @@ Partial Class Casualty_CANewRegistration
                     Me.txtCity.Attributes.Add("class", "Mandatory")
                 Else
                     _genfun.RunScript(Me, "$('#txtCity').removeClass('Mandatory');", True)
-                    Me.txtCity.Attributes.Remove("Mandatory")
+                    Me.txtCity.Attributes.Add("class", "clsDictList NewText")
                 End If
 
                 ' The title dropdown is driven by the SA_CODE setting.
@@ -73,7 +74,7 @@ Partial Class Casualty_CANewRegistration
                     Me.cmbtitle.Attributes.Add("class", "Mandatory")
                 Else
                     _genfun.RunScript(Me, "$('#cmbtitle').removeClass('Mandatory');", True)
-                    Me.cmbtitle.Attributes.Remove("Mandatory")
+                    Me.cmbtitle.Attributes.Remove("class")
                 End If
 
                 If mdtMandatoryTable.Select("[MDC_SCREEN]='REGISTRATION' AND [MDC_FIELD]='PTC_LOADD1'").Count > 0 Then
@@ -81,7 +82,7 @@ Partial Class Casualty_CANewRegistration
                     Me.txtAdd1.Attributes.Add("class", "Mandatory")
                 Else
                     _genfun.RunScript(Me, "$('#txtAdd1').removeClass('Mandatory');", True)
-                    Me.txtAdd1.Attributes.Remove("Mandatory")
+                    Me.txtAdd1.Attributes.Add("class", "NewText")
                 End If
 
                 If mdtMandatoryTable.Select("[MDC_SCREEN]='REGISTRATION' AND [MDC_FIELD]='PTC_LOADD3'").Count > 0 Then
@@ -89,7 +90,7 @@ Partial Class Casualty_CANewRegistration
                     Me.txtAdd3.Attributes.Add("class", "Mandatory")
                 Else
                     _genfun.RunScript(Me, "$('#txtAdd3').removeClass('Mandatory');", True)
-                    Me.txtAdd3.Attributes.Remove("Mandatory")
+                    Me.txtAdd3.Attributes.Add("class", "NewText")
                 End If
 
                 ' PTC_LOADD2 controls txtAdd4; the same code also controls txtDistEmirates below.
@@ -98,7 +99,7 @@ Partial Class Casualty_CANewRegistration
                     Me.txtAdd4.Attributes.Add("class", "Mandatory")
                 Else
                     _genfun.RunScript(Me, "$('#txtAdd4').removeClass('Mandatory');", True)
-                    Me.txtAdd4.Attributes.Remove("Mandatory")
+                    Me.txtAdd4.Attributes.Add("class", "NewText")
                 End If
 
                 If mdtMandatoryTable.Select("[MDC_SCREEN]='REGISTRATION' AND [MDC_FIELD]='PTC_MOBILE'").Count > 0 Then
@@ -106,7 +107,7 @@ Partial Class Casualty_CANewRegistration
                     Me.txtMobile.Attributes.Add("class", "Mandatory")
                 Else
                     _genfun.RunScript(Me, "$('#txtMobile').removeClass('Mandatory');", True)
-                    Me.txtMobile.Attributes.Remove("Mandatory")
+                    Me.txtMobile.Attributes.Add("class", "NewText")
                 End If
 
                 ' Same PTC_LOADD2 check as txtAdd4, so these two fields are always marked or
@@ -116,14 +117,14 @@ Partial Class Casualty_CANewRegistration
                     Me.txtDistEmirates.Attributes.Add("class", "Mandatory")
                 Else
                     _genfun.RunScript(Me, "$('#txtDistEmirates').removeClass('Mandatory');", True)
-                    Me.txtDistEmirates.Attributes.Remove("Mandatory")
+                    Me.txtDistEmirates.Attributes.Add("class", "clsDictList NewText")
                 End If
                 If mdtMandatoryTable.Select("[MDC_SCREEN]='REGISTRATION' AND [MDC_FIELD]='PTC_LOPIN'").Count > 0 Then
                     _genfun.RunScript(Me, "$('#txtPin').addClass('Mandatory');", True)
                     Me.txtPin.Attributes.Add("class", "Mandatory")
                 Else
                     _genfun.RunScript(Me, "$('#txtPin').removeClass('Mandatory');", True)
-                    Me.txtPin.Attributes.Remove("Mandatory")
+                    Me.txtPin.Attributes.Add("class", "NewText")
                 End If
 
                 If mdtMandatoryTable.Select("[MDC_SCREEN]='REGISTRATION' AND [MDC_FIELD]='PTC_IDENTIFICATIONMARK'").Count > 0 Then
@@ -131,7 +132,7 @@ Partial Class Casualty_CANewRegistration
                     Me.txtIfMark.Attributes.Add("class", "Mandatory")
                 Else
                     _genfun.RunScript(Me, "$('#txtIfMark').removeClass('Mandatory');", True)
-                    Me.txtIfMark.Attributes.Remove("Mandatory")
+                    Me.txtIfMark.Attributes.Add("class", "NewText")
                 End If
             End If
         Catch ex As Exception
