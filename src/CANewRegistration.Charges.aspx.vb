@@ -168,7 +168,6 @@ Partial Class Casualty_CANewRegistration
             Dim opFeeDetails As DataTable
             Dim objOpFees As New CANewRegistrationBLL()
             opFeeDetails = objOpFees.GetOPFeeDetails(hfmhcode.Value)
-            Dim Amount As Decimal = 0
             If opFeeDetails.Rows.Count > 0 Then
                 _genfun.ConvertToDate(Me.txtRegDate.Value, billDate, "dd/MM/yyyy")
                 Dim currdate As Date = billDate & " " & TimeOfDay.ToString("h:mm:ss tt")

@@ -148,7 +148,6 @@ Partial Class Casualty_CANewRegistration
         Dim doctorbal As New EO.DoctorBLL
         Dim TokenTable As New DataTable
         Dim TokenBlockTable As New DataTable
-        Dim blockTokendt As New DataTable
         Dim appsetting As New AppSettings
         Dim newregbal As New EO.CANewRegistrationBLL
         Try

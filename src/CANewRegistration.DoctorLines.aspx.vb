@@ -30,7 +30,6 @@ Partial Class Casualty_CANewRegistration
     Protected Sub RptRegistration_ItemCommand(source As Object, e As System.Web.UI.WebControls.RepeaterCommandEventArgs) Handles RptRegistration.ItemCommand
         Try
             Dim dt As DataTable
-            Dim errorLogDS As DataSet
             Dim dr As DataRow
             Dim genFun As GenFunction
             dt = New DataTable

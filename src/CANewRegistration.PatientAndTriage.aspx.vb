@@ -24,7 +24,6 @@ Partial Class Casualty_CANewRegistration
         If dtTriage.Rows.Count > 0 Then
             divtriage.Visible = False
             divtriagemaster.Visible = True
-            Dim tblTriage As New HtmlTable()
             For Each row As DataRow In dtTriage.Rows
                 ' Colour and name come from the table and are HTML-encoded before going into the
                 ' markup. The value attribute is always one of the five letters tested below.
@@ -99,14 +98,12 @@ Partial Class Casualty_CANewRegistration
     'added for search patient command
     Private Sub LoadPatient()
 
-        Dim _patientBLL = New PatientBLL()
         Dim _registrationBLL = New RegistrationBLL()
         Dim _patient = New PatientDto()
         Dim _genFunction As New GenFunction
         Dim dtPatient As New DataTable()
         Dim _genHospitalSettingsDto As New HospitalSettingsDto()
         Dim _settings As New SettingsBLL()
-        Dim _InsuranceBLL As New InsuranceBLL()
 
         Try
             _genHospitalSettingsDto = _settings.GetHospitalSettings()

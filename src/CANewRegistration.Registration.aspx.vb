@@ -13,7 +13,6 @@ Partial Public Class Casualty_CANewRegistration
     '-------------------------------Server methods--------------------
     Protected Sub btnRegistration_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRegistration.ServerClick
 
-        Dim objGenFun As New GenFunction
         Dim billDate As DateTime = New DateTime
         Dim PatID As Integer = 0
 
@@ -369,15 +368,11 @@ Partial Public Class Casualty_CANewRegistration
     ''' step throws. Callers must check for Nothing before using the result.
     ''' </summary>
     Private Function GetPatientDto() As Core.CANewRegPatientDto
-        Dim clsPatientBll As New Domain.PatientBLL
         Dim patient As New CANewRegPatientDto
         Dim bllReg As New Domain.CANewRegistrationBLL()
         Dim _genfun As New GenFunction
         Dim dtRegDate As DateTime
 
-        Dim dtPatient As DataTable = New DataTable
-        Dim dtAddress As DataTable = New DataTable
-        Dim dtBaseFee As DataTable = New DataTable
         Try
 
 

@@ -23,35 +23,25 @@ Partial Class Casualty_CANewRegistration
         Dim lsreceiptlist As List(Of CANewRegReceiptDto)
         Dim caNewRegBal As New Cylaza.Mediware.CAS.Domain.CANewRegistrationBLL
         Dim dtOPFees As DataTable
-        Dim objGen As New GenFunction
         Dim dateExpr As DateTime
         Dim sparesteracc As String = ""
-        Dim Hosp_code, lsqlbilldt As String
-        Dim arrli, arreditd, arrsavd, arrrem As New ArrayList
+        Dim arreditd, arrsavd, arrrem As New ArrayList
         Dim settingsBll As New SettingsBLL()
         Dim dtPatientCode As DataTable
-        Dim lstApoDataTable As DataTable
         Dim spescirty As String = ""
-        Dim DateExpiry, sql, lsvalue, lschknum, lsopduraton As String
-        Dim lsslno As Integer = 0
+        Dim lsvalue, lschknum, lsopduraton As String
         Dim dateChkString As String = Nothing
         Dim dateString As String = Nothing
         dateChkString = "30/12/9999"
         dateString = "30/12/9999"
-        Dim aasRecceiptDto, specialseRecceiptDto As CANewRegReceiptDto
-        Dim aasRecceiptDtoAddNew As CANewRegReceiptDto
-        Dim specialseRecceiptDtoAddNew As CANewRegReceiptDto
-        Dim lsscscode, lsconscode, lsadvcode As String
-        Dim aasRecceiptDto1, specialseRecceiptDto1 As CANewRegReceiptDto
+        Dim aasRecceiptDto As CANewRegReceiptDto
         Dim aasRecceiptDtoAddNew1 As CANewRegReceiptDto
-        Dim specialseRecceiptDtoAddNew1 As CANewRegReceiptDto
         Dim ili As Integer
-        Dim lspatientscode, lsadvcode1, lsno As String
-        Dim aasRecceiptDto2, specialseRecceiptDto2 As CANewRegReceiptDto
+        Dim lspatientscode As String
         Dim aasRecceiptDtoAddNew2 As CANewRegReceiptDto
         Dim specialseRecceiptDtoAddNew2 As CANewRegReceiptDto
         Dim specreceipt As CANewRegReceiptDto
-        Dim ldSpfee, receiptHeaderDto As CANewRegReceiptDto
+        Dim receiptHeaderDto As CANewRegReceiptDto
         Dim decTotalNetAmt As Decimal
         Dim counter As Integer
         Dim decTotalAmtAllReceipts As Decimal
@@ -815,7 +805,6 @@ Partial Class Casualty_CANewRegistration
             End If
 
             bSavedVisit = False
-            Dim lsto4 As Boolean = False
             With vis
                 vis.vsc_Type = cmbChartFor.SelectedValue
             End With

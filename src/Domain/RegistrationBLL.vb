@@ -31,12 +31,4 @@ Namespace Cylaza.Mediware.CAS.Domain
 
     End Class
 
-    ''' <summary>Patient business object the search creates; the page calls none of its members.</summary>
-    Public Class PatientBLL
-    End Class
-
-    ''' <summary>Insurance business object the search creates; the page calls none of its members.</summary>
-    Public Class InsuranceBLL
-    End Class
-
 End Namespace
