@@ -51,8 +51,8 @@ Partial Class Casualty_CANewRegistration
 
                 ' A registration date in the future gives a negative span, and the counts then
                 ' stay 0.
-                If Convert.ToInt32(diff.Days) >= 0 Then
-                    totalday = Convert.ToInt32(diff.Days)
+                If diff.Days >= 0 Then
+                    totalday = diff.Days
                     ' CInt rounds rather than truncates, to even on halves: 44 days gives 1 month,
                     ' 45 gives 2, 75 gives 2.
                     months = CInt(totalday / 30)
@@ -104,10 +104,10 @@ Partial Class Casualty_CANewRegistration
         ' With no items, the doctor code can only come from the footer, and the same rules run
         ' once.
         If RptRegistration.Items.Count = 0 Then
-            Dim lbl As Control
+            Dim footControl As Control
 
-            lbl = RptRegistration.Controls(RptRegistration.Controls.Count - 1).Controls(0)
-            dtrenfee = (New CANewRegistrationBLL()).GetDoctorFeeForRenewal(CType(lbl.FindControl("hidFootDoCode"), HtmlControls.HtmlInputHidden).Value)
+            footControl = RptRegistration.Controls(RptRegistration.Controls.Count - 1).Controls(0)
+            dtrenfee = (New CANewRegistrationBLL()).GetDoctorFeeForRenewal(CType(footControl.FindControl("hidFootDoCode"), HtmlControls.HtmlInputHidden).Value)
             opFee = (New CANewRegistrationBLL()).GetOPFeeDetails(Session("HoCode"))
             dtRegistration = (New CANewRegistrationBLL()).GetPatientRegistrationDetails()
             If hfmenu.Value = "V" Then
@@ -116,8 +116,8 @@ Partial Class Casualty_CANewRegistration
                 Dim currentDate As DateTime = (Date.Now.Date.ToString("dd/MM/yyy"))
                 Dim diff As TimeSpan = currentDate.Subtract(Actualregdate)
 
-                If Convert.ToInt32(diff.Days) >= 0 Then
-                    totalday = Convert.ToInt32(diff.Days)
+                If diff.Days >= 0 Then
+                    totalday = diff.Days
                     months = CInt(totalday / 30)
                 End If
             End If
@@ -154,7 +154,7 @@ Partial Class Casualty_CANewRegistration
                     txtRegRenewalAmt.Value = FormatNumber(0, Convert.ToInt32(decimalCount))
                 End If
             End If
-            lbl = Nothing
+            footControl = Nothing
         End If
 
     End Sub

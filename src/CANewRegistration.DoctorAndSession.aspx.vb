@@ -172,17 +172,17 @@ Partial Class Casualty_CANewRegistration
             End If
 
             Dim registrationbal As New EO.CANewRegistrationBLL
-            Dim regsitrationdt As DataTable
+            Dim registrationdt As DataTable
 
 
-            regsitrationdt = registrationbal.GetPatientRegistrationDetails()
-            If regsitrationdt.Rows.Count > 0 Then
-                hfregpdcode.Value = regsitrationdt.Rows(0).Item("REG_PD_CODE").ToString
-                hfconpdcode.Value = regsitrationdt.Rows(0).Item("CON_PD_CODE").ToString
-                hfrenpdcode.Value = regsitrationdt.Rows(0).Item("REN_PD_CODE").ToString
-                hfadvpdcode.Value = regsitrationdt.Rows(0).Item("ADV_PD_CODE").ToString
-                hfmlcpdcode.Value = regsitrationdt.Rows(0).Item("MLC_PD_CODE").ToString
-                hfsplpdcode.Value = regsitrationdt.Rows(0).Item("SPL_PD_CODE").ToString
+            registrationdt = registrationbal.GetPatientRegistrationDetails()
+            If registrationdt.Rows.Count > 0 Then
+                hfregpdcode.Value = registrationdt.Rows(0).Item("REG_PD_CODE").ToString
+                hfconpdcode.Value = registrationdt.Rows(0).Item("CON_PD_CODE").ToString
+                hfrenpdcode.Value = registrationdt.Rows(0).Item("REN_PD_CODE").ToString
+                hfadvpdcode.Value = registrationdt.Rows(0).Item("ADV_PD_CODE").ToString
+                hfmlcpdcode.Value = registrationdt.Rows(0).Item("MLC_PD_CODE").ToString
+                hfsplpdcode.Value = registrationdt.Rows(0).Item("SPL_PD_CODE").ToString
             End If
 
 
@@ -238,7 +238,7 @@ Partial Class Casualty_CANewRegistration
         Dim regbal As New EO.CANewRegistrationBLL
         Dim TotalAmt As Decimal
         Dim consultfee As Decimal = 0
-        Dim doccode As DateTime
+        Dim docDate As DateTime
         Try
             Dim footerdocode As String = ""
             Dim isdocodeexists As Boolean = False
@@ -271,7 +271,7 @@ Partial Class Casualty_CANewRegistration
                 Return
             End If
 
-            _genfun.ConvertToDate(hfDocDate.Value, doccode, "dd/MM/yyyy")
+            _genfun.ConvertToDate(hfDocDate.Value, docDate, "dd/MM/yyyy")
             If GetNonConsultingDays(hfDoCode.Value) Then
                 _genfun.RunScript(Me, "ShowMandatory($('#hfmenu').val());", True)
                 _genfun.RunScript(Me, "ShowError('Warning','Non Consulting Days');", True)
@@ -318,7 +318,7 @@ Partial Class Casualty_CANewRegistration
                     CType(control_foot.FindControl("txtSpecialFee"), HtmlInputText).Value = "0.00"
                 End If
 
-                CType(control_foot.FindControl("txtAmount"), HtmlInputText).Value = Convert.ToDecimal(consultfee) - Convert.ToDecimal(CType(control_foot.FindControl("txtAdvFee"), HtmlInputText).Value) + Convert.ToDecimal(CType(control_foot.FindControl("txtSpecialFee"), HtmlInputText).Value)
+                CType(control_foot.FindControl("txtAmount"), HtmlInputText).Value = consultfee - Convert.ToDecimal(CType(control_foot.FindControl("txtAdvFee"), HtmlInputText).Value) + Convert.ToDecimal(CType(control_foot.FindControl("txtSpecialFee"), HtmlInputText).Value)
 
                 TotalAmt = CDec(FormatNumber(((Convert.ToDecimal(CType(control_foot.FindControl("txtAmount"), HtmlInputText).Value) * Convert.ToDecimal(CType(control_foot.FindControl("hidFootDisPerc"), HtmlInputHidden).Value)) / 100), 2))
                 CType(control_foot.FindControl("hidFootDisAmt"), HtmlInputHidden).Value = FormatNumber(TotalAmt, Convert.ToInt32(decimalCount))

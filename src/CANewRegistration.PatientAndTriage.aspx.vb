@@ -17,7 +17,7 @@ Partial Class Casualty_CANewRegistration
         Dim _settings As New CASettingsBLL()
         Dim dtTriage As New DataTable()
         Dim strTriage As New StringBuilder()
-        Dim ab = 1
+        Dim rowNumber = 1
         hdnTriage.Value = ""
         dtTriage = _settings.LoadTriageMaster("")
         ' An empty triage table falls back to divtriage instead of the generated buttons.
@@ -29,11 +29,11 @@ Partial Class Casualty_CANewRegistration
                 ' markup. The value attribute is always one of the five letters tested below.
                 Dim triageColor As String = HttpUtility.HtmlEncode(Convert.ToString(row("color")))
                 Dim triageName As String = HttpUtility.HtmlEncode(Convert.ToString(row("TriageName")))
-                ' Only the first row is checked, since ab counts every row, even one whose
+                ' Only the first row is checked, since rowNumber counts every row, even one whose
                 ' TriageDefault matches none of these letters; if that first row is unmatched, no
                 ' radio starts checked.
                 If row("TriageDefault") = "I" Then
-                    If ab = 1 Then
+                    If rowNumber = 1 Then
                         ' All radios share name OPtTriage, so the browser lets only one be
                         ' selected. Each id is fixed per category and tied to its label's for
                         ' attribute.
@@ -44,7 +44,7 @@ Partial Class Casualty_CANewRegistration
                     strTriage.AppendLine("<label for='OPtImedte' class='TriageLblStyle' style='background-color:" & triageColor & ";cursor:pointer;border:1px solid;border-color:" & triageColor & "'><b>" & triageName & "</b></label>")
 
                 ElseIf row("TriageDefault") = "O" Then
-                    If ab = 1 Then
+                    If rowNumber = 1 Then
                         strTriage.AppendLine("<input type='radio' id='OPtObser' runat='server' value='" & row("TriageDefault") & "' name='OPtTriage' checked='checked'/>")
                     Else
                         strTriage.AppendLine("<input type='radio' id='OPtObser' runat='server' value='" & row("TriageDefault") & "'   name='OPtTriage'/>")
@@ -52,7 +52,7 @@ Partial Class Casualty_CANewRegistration
                     strTriage.AppendLine("<label for='OPtObser' class='TriageLblStyle' style='background-color:" & triageColor & ";cursor:pointer;border:1px solid;border-color:" & triageColor & "'><b>" & triageName & "</b></label>")
 
                 ElseIf row("TriageDefault") = "W" Then
-                    If ab = 1 Then
+                    If rowNumber = 1 Then
                         strTriage.AppendLine("<input type='radio' id='OPtWait' value='" & row("TriageDefault") & "' name='OPtTriage' checked='checked'/>")
                     Else
                         strTriage.AppendLine("<input type='radio' id='OPtWait' value='" & row("TriageDefault") & "' name='OPtTriage'/>")
@@ -61,7 +61,7 @@ Partial Class Casualty_CANewRegistration
 
 
                 ElseIf row("TriageDefault") = "D" Then
-                    If ab = 1 Then
+                    If rowNumber = 1 Then
                         strTriage.AppendLine("<input type='radio' id='OPtDismis' value='" & row("TriageDefault") & "'  name='OPtTriage' checked='checked'/>")
                     Else
                         strTriage.AppendLine("<input type='radio' id='OPtDismis' value='" & row("TriageDefault") & "' name='OPtTriage'/>")
@@ -70,7 +70,7 @@ Partial Class Casualty_CANewRegistration
 
 
                 ElseIf row("TriageDefault") = "E" Then
-                    If ab = 1 Then
+                    If rowNumber = 1 Then
                         strTriage.AppendLine("<input type='radio' id='OPtExptnt' value='" & row("TriageDefault") & "'  name='OPtTriage' checked='checked'/>")
                     Else
                         strTriage.AppendLine("<input type='radio' id='OPtExptnt' value='" & row("TriageDefault") & "'  name='OPtTriage'/>")
@@ -81,7 +81,7 @@ Partial Class Casualty_CANewRegistration
                 End If
 
 
-                ab += 1
+                rowNumber += 1
             Next
             strTriage.AppendLine("<br/>")
             divtriagemaster.InnerHtml = strTriage.ToString()
@@ -247,7 +247,7 @@ Partial Class Casualty_CANewRegistration
     Protected Sub rdbTriage_DataBound(sender As Object, e As System.EventArgs) Handles rdbTriage.DataBound
 
     End Sub
-    Protected Sub btSession_btnUnknow(sender As Object, e As System.EventArgs) Handles btnUnknow.ServerClick
+    Protected Sub btnUnknow_ServerClick(sender As Object, e As System.EventArgs) Handles btnUnknow.ServerClick
         Try
             Dim result As Boolean = False
             Dim _new = New CANewRegistrationBLL()

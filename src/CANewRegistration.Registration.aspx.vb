@@ -14,7 +14,7 @@ Partial Public Class Casualty_CANewRegistration
     Protected Sub btnRegistration_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRegistration.ServerClick
 
         Dim billDate As DateTime = New DateTime
-        Dim PatID As Integer = 0
+        Dim visitCount As Integer = 0
 
         Dim clsPat As New Cylaza.Mediware.CAS.Domain.CANewRegistrationBLL
 
@@ -214,7 +214,7 @@ Partial Public Class Casualty_CANewRegistration
             For i As Integer = 0 To RptRegistration.Items.Count - 1
                 ' CheckVisit results are summed over every doctor row, so one positive count for
                 ' any doctor blocks the whole save. The doctor and session codes come from each row.
-                PatID = PatID + clsPat.CheckVisit(txtPatientID.Value, CType(RptRegistration.Items(i).FindControl("hidDoCode"), HtmlInputHidden).Value, CType(RptRegistration.Items(i).FindControl("hidSessionCode"), HtmlInputHidden).Value, billDate, Session("HoCode"))
+                visitCount = visitCount + clsPat.CheckVisit(txtPatientID.Value, CType(RptRegistration.Items(i).FindControl("hidDoCode"), HtmlInputHidden).Value, CType(RptRegistration.Items(i).FindControl("hidSessionCode"), HtmlInputHidden).Value, billDate, Session("HoCode"))
 
                 Dim strvisitStatus As String = ""
                 ' hdnvisitcount is only ever set to "1" here and is never cleared, so one "Y"
@@ -225,9 +225,9 @@ Partial Public Class Casualty_CANewRegistration
                 End If
             Next
 
-            ' With no doctor rows the loop never runs and PatID stays 0, so an empty list is
+            ' With no doctor rows the loop never runs and visitCount stays 0, so an empty list is
             ' caught by the check further down instead.
-            If PatID > 0 Then
+            If visitCount > 0 Then
                 RunScript("ShowError('Warning','Duplicate visit Entry.Cannot Save.');", False)
                 _genfun.RunScript(Me, "SetDateFormat();ShowMandatory($('#hfmenu').val());", False)
                 btnRegistration.Disabled = False

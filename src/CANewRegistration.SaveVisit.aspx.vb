@@ -24,23 +24,22 @@ Partial Class Casualty_CANewRegistration
         Dim caNewRegBal As New Cylaza.Mediware.CAS.Domain.CANewRegistrationBLL
         Dim dtOPFees As DataTable
         Dim dateExpr As DateTime
-        Dim sparesteracc As String = ""
+        Dim lsinsuranceno As String = ""
         Dim arreditd, arrsavd, arrrem As New ArrayList
         Dim settingsBll As New SettingsBLL()
         Dim dtPatientCode As DataTable
-        Dim spescirty As String = ""
+        Dim lsschemecode As String = ""
         Dim lsvalue, lschknum, lsopduraton As String
         Dim dateChkString As String = Nothing
         Dim dateString As String = Nothing
         dateChkString = "30/12/9999"
         dateString = "30/12/9999"
-        Dim aasRecceiptDto As CANewRegReceiptDto
-        Dim aasRecceiptDtoAddNew1 As CANewRegReceiptDto
+        Dim regReceiptDto As CANewRegReceiptDto
+        Dim mlcAdvReceiptDto As CANewRegReceiptDto
         Dim ili As Integer
-        Dim lspatientscode As String
-        Dim aasRecceiptDtoAddNew2 As CANewRegReceiptDto
-        Dim specialseRecceiptDtoAddNew2 As CANewRegReceiptDto
-        Dim specreceipt As CANewRegReceiptDto
+        Dim splReceiptDto As CANewRegReceiptDto
+        Dim consultReceiptDto As CANewRegReceiptDto
+        Dim visitReceiptDto As CANewRegReceiptDto
         Dim receiptHeaderDto As CANewRegReceiptDto
         Dim decTotalNetAmt As Decimal
         Dim counter As Integer
@@ -116,94 +115,94 @@ Partial Class Casualty_CANewRegistration
 
             If RptRegistration.Items.Count > 0 Then
                 Dim rptControl As Repeater = RptRegistration
-                aasRecceiptDto = New CANewRegReceiptDto()
+                regReceiptDto = New CANewRegReceiptDto()
                 If hfmenu.Value = "R" Then
                     If Convert.ToDouble(IIf(Not Me.txtRegRenewalAmt.Value = "", txtRegRenewalAmt.Value, "0")) <> 0 Then
-                        aasRecceiptDto.slno = counter
+                        regReceiptDto.slno = counter
 
                         _genfun.ConvertToDate(Me.txtRegDate.Value, billDate, "dd/MM/yyyy")
-                        aasRecceiptDto.Rpd_Date = billDate & " " & TimeOfDay.ToString("h:mm:ss tt")
-                        aasRecceiptDto.Rpc_Cnt = counter
-                        aasRecceiptDto.Rpc_Cacr = cmbPaymentType.SelectedValue
-                        aasRecceiptDto.Rpc_Code = "RG"
+                        regReceiptDto.Rpd_Date = billDate & " " & TimeOfDay.ToString("h:mm:ss tt")
+                        regReceiptDto.Rpc_Cnt = counter
+                        regReceiptDto.Rpc_Cacr = cmbPaymentType.SelectedValue
+                        regReceiptDto.Rpc_Code = "RG"
 
-                        aasRecceiptDto.Do_Code = DirectCast(rptControl.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
-                        aasRecceiptDto.sessioncode = DirectCast(rptControl.Items(0).FindControl("hidSessionCode"), HtmlControls.HtmlInputHidden).Value
-                        aasRecceiptDto.tokenno = DirectCast(rptControl.Items(0).FindControl("hidToken"), HtmlControls.HtmlInputHidden).Value
-                        aasRecceiptDto.roomcode = DirectCast(rptControl.Items(0).FindControl("hidConRoomCode"), HtmlControls.HtmlInputHidden).Value
+                        regReceiptDto.Do_Code = DirectCast(rptControl.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
+                        regReceiptDto.sessioncode = DirectCast(rptControl.Items(0).FindControl("hidSessionCode"), HtmlControls.HtmlInputHidden).Value
+                        regReceiptDto.tokenno = DirectCast(rptControl.Items(0).FindControl("hidToken"), HtmlControls.HtmlInputHidden).Value
+                        regReceiptDto.roomcode = DirectCast(rptControl.Items(0).FindControl("hidConRoomCode"), HtmlControls.HtmlInputHidden).Value
 
                         If hidNewIns.Value = "Y" Then
-                            aasRecceiptDto.Pd_Code = reg_pd_code
+                            regReceiptDto.Pd_Code = reg_pd_code
                         Else
-                            aasRecceiptDto.Pd_Code = hfregpdcode.Value
+                            regReceiptDto.Pd_Code = hfregpdcode.Value
                         End If
 
 
-                        aasRecceiptDto.Rpn_GroAmt = Convert.ToDecimal(txtRegRenewalAmt.Value)
-                        decTotalAmtAllReceipts = aasRecceiptDto.Rpn_GroAmt
-                        aasRecceiptDto.Rpn_DisPerc = FormatNumber("0", decimalCount)
-                        aasRecceiptDto.Rpn_DisAmt = FormatNumber("0", decimalCount)
+                        regReceiptDto.Rpn_GroAmt = Convert.ToDecimal(txtRegRenewalAmt.Value)
+                        decTotalAmtAllReceipts = regReceiptDto.Rpn_GroAmt
+                        regReceiptDto.Rpn_DisPerc = FormatNumber("0", decimalCount)
+                        regReceiptDto.Rpn_DisAmt = FormatNumber("0", decimalCount)
                         decTotalDiscAllReceipts = FormatNumber("0", decimalCount)
-                        aasRecceiptDto.Rpn_NetAmt = FormatNumber((decTotalAmtAllReceipts - aasRecceiptDto.Rpn_DisAmt), decimalCount, , , TriState.False).ToString.Replace(",", "")
-                        aasRecceiptDto.Rpn_Refund = FormatNumber("0", decimalCount)
-                        aasRecceiptDto.Rpc_Cancel = "N"
+                        regReceiptDto.Rpn_NetAmt = FormatNumber((decTotalAmtAllReceipts - regReceiptDto.Rpn_DisAmt), decimalCount, , , TriState.False).Replace(",", "")
+                        regReceiptDto.Rpn_Refund = FormatNumber("0", decimalCount)
+                        regReceiptDto.Rpc_Cancel = "N"
 
-                        aasRecceiptDto.UserCode = hfuserCode.Value
-                        aasRecceiptDto.Bl_Code = Me.hfBLCode.Value
-                        aasRecceiptDto.Rpc_Patient = "N"
-                        aasRecceiptDto.Pt_No = Me.txtPatientID.Value.Trim
-                        aasRecceiptDto.Da_Code = ""
-                        aasRecceiptDto.Rpn_Deduct = FormatNumber("0", decimalCount)
-                        aasRecceiptDto.Rpn_Copayment = FormatNumber("0", decimalCount)
-                        aasRecceiptDto.Rpn_CopaymentPer = FormatNumber("0", decimalCount)
-                        aasRecceiptDto.Rpc_Scheme = receiptHeaderDto.Rpc_Scheme
+                        regReceiptDto.UserCode = hfuserCode.Value
+                        regReceiptDto.Bl_Code = Me.hfBLCode.Value
+                        regReceiptDto.Rpc_Patient = "N"
+                        regReceiptDto.Pt_No = Me.txtPatientID.Value.Trim
+                        regReceiptDto.Da_Code = ""
+                        regReceiptDto.Rpn_Deduct = FormatNumber("0", decimalCount)
+                        regReceiptDto.Rpn_Copayment = FormatNumber("0", decimalCount)
+                        regReceiptDto.Rpn_CopaymentPer = FormatNumber("0", decimalCount)
+                        regReceiptDto.Rpc_Scheme = receiptHeaderDto.Rpc_Scheme
 
-                        aasRecceiptDto.Mh_Code = Me.hfmhcode.Value
-                        aasRecceiptDto.Dc_Code = ""
+                        regReceiptDto.Mh_Code = Me.hfmhcode.Value
+                        regReceiptDto.Dc_Code = ""
 
                         If Not hdnschemecode.Value = "" Then
-                            aasRecceiptDto.Rpc_Scheme = "Y"
+                            regReceiptDto.Rpc_Scheme = "Y"
                         Else
-                            aasRecceiptDto.Rpc_Scheme = "N"
+                            regReceiptDto.Rpc_Scheme = "N"
                         End If
 
                         vis.DoctorCode = DirectCast(rptControl.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
                         receiptHeaderDto.Do_Code = DirectCast(rptControl.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
 
-                        aasRecceiptDto.IsEdited = False
-                        aasRecceiptDto.IsRemoved = False
-                        aasRecceiptDto.IsSaved = False
+                        regReceiptDto.IsEdited = False
+                        regReceiptDto.IsRemoved = False
+                        regReceiptDto.IsSaved = False
 
-                        lstTokenForNewRegstn.Add(aasRecceiptDto)
+                        lstTokenForNewRegstn.Add(regReceiptDto)
                         counter = counter + 1
                     End If
                 End If
                 If chkMLCForPatient.Checked And (Convert.ToDecimal(IIf(txtMLCAmount.Value = "", "0", txtMLCAmount.Value)) > 0) Then
-                    aasRecceiptDtoAddNew1 = New CANewRegReceiptDto()
-                    aasRecceiptDtoAddNew1.slno = counter + 1
+                    mlcAdvReceiptDto = New CANewRegReceiptDto()
+                    mlcAdvReceiptDto.slno = counter + 1
 
                     'conversion date string to date.
 
                     _genfun.ConvertToDate(Me.txtRegDate.Value, billDate, "dd/MM/yyyy")
 
 
-                    aasRecceiptDtoAddNew1.Rpd_Date = billDate & " " & TimeOfDay.ToString("h:mm:ss tt")
-                    aasRecceiptDtoAddNew1.Rpc_Cnt = counter
-                    aasRecceiptDtoAddNew1.Rpc_Cacr = cmbPaymentType.SelectedValue
-                    aasRecceiptDtoAddNew1.Rpc_Code = "ML"
-                    aasRecceiptDtoAddNew1.Do_Code = DirectCast(rptControl.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
-                    aasRecceiptDtoAddNew1.sessioncode = DirectCast(rptControl.Items(0).FindControl("hidSessionCode"), HtmlControls.HtmlInputHidden).Value
-                    aasRecceiptDtoAddNew1.tokenno = DirectCast(rptControl.Items(0).FindControl("hidToken"), HtmlControls.HtmlInputHidden).Value
+                    mlcAdvReceiptDto.Rpd_Date = billDate & " " & TimeOfDay.ToString("h:mm:ss tt")
+                    mlcAdvReceiptDto.Rpc_Cnt = counter
+                    mlcAdvReceiptDto.Rpc_Cacr = cmbPaymentType.SelectedValue
+                    mlcAdvReceiptDto.Rpc_Code = "ML"
+                    mlcAdvReceiptDto.Do_Code = DirectCast(rptControl.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
+                    mlcAdvReceiptDto.sessioncode = DirectCast(rptControl.Items(0).FindControl("hidSessionCode"), HtmlControls.HtmlInputHidden).Value
+                    mlcAdvReceiptDto.tokenno = DirectCast(rptControl.Items(0).FindControl("hidToken"), HtmlControls.HtmlInputHidden).Value
 
-                    aasRecceiptDtoAddNew1.roomcode = DirectCast(rptControl.Items(0).FindControl("hidConRoomCode"), HtmlControls.HtmlInputHidden).Value
+                    mlcAdvReceiptDto.roomcode = DirectCast(rptControl.Items(0).FindControl("hidConRoomCode"), HtmlControls.HtmlInputHidden).Value
                     vis.DoctorCode = DirectCast(rptControl.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
 
                     receiptHeaderDto.Do_Code = DirectCast(rptControl.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
 
                     If hidNewIns.Value = "Y" Then
-                        aasRecceiptDtoAddNew1.Pd_Code = mlc_pd_code
+                        mlcAdvReceiptDto.Pd_Code = mlc_pd_code
                     Else
-                        aasRecceiptDtoAddNew1.Pd_Code = hfmlcpdcode.Value
+                        mlcAdvReceiptDto.Pd_Code = hfmlcpdcode.Value
                     End If
 
                     If txtMLCAmount.Value = "" Then
@@ -211,191 +210,190 @@ Partial Class Casualty_CANewRegistration
                     End If
 
 
-                    aasRecceiptDtoAddNew1.Rpn_GroAmt = Convert.ToDecimal(txtMLCAmount.Value)
-                    decTotalAmtAllReceipts = aasRecceiptDtoAddNew1.Rpn_GroAmt
-                    aasRecceiptDtoAddNew1.Rpn_DisPerc = FormatNumber("0", decimalCount)
-                    aasRecceiptDtoAddNew1.Rpn_DisAmt = FormatNumber("0", decimalCount)
+                    mlcAdvReceiptDto.Rpn_GroAmt = Convert.ToDecimal(txtMLCAmount.Value)
+                    decTotalAmtAllReceipts = mlcAdvReceiptDto.Rpn_GroAmt
+                    mlcAdvReceiptDto.Rpn_DisPerc = FormatNumber("0", decimalCount)
+                    mlcAdvReceiptDto.Rpn_DisAmt = FormatNumber("0", decimalCount)
                     decTotalDiscAllReceipts = FormatNumber("0", decimalCount)
-                    aasRecceiptDtoAddNew1.Rpn_NetAmt = FormatNumber(Convert.ToDecimal(aasRecceiptDtoAddNew1.Rpn_GroAmt - aasRecceiptDtoAddNew1.Rpn_DisAmt), decimalCount, , , TriState.False).ToString.Replace(",", "")
-                    aasRecceiptDtoAddNew1.Rpn_Refund = FormatNumber("0", decimalCount)
-                    aasRecceiptDtoAddNew1.Rpc_Cancel = "N"
+                    mlcAdvReceiptDto.Rpn_NetAmt = FormatNumber(mlcAdvReceiptDto.Rpn_GroAmt - mlcAdvReceiptDto.Rpn_DisAmt, decimalCount, , , TriState.False).Replace(",", "")
+                    mlcAdvReceiptDto.Rpn_Refund = FormatNumber("0", decimalCount)
+                    mlcAdvReceiptDto.Rpc_Cancel = "N"
 
 
-                    aasRecceiptDtoAddNew1.UserCode = hfuserCode.Value
-                    aasRecceiptDtoAddNew1.Bl_Code = Me.hfBLCode.Value
-                    aasRecceiptDtoAddNew1.Rpc_Patient = "N"
-                    aasRecceiptDtoAddNew1.Pt_No = Me.txtPatientID.Value.Trim
-                    aasRecceiptDtoAddNew1.Da_Code = ""
+                    mlcAdvReceiptDto.UserCode = hfuserCode.Value
+                    mlcAdvReceiptDto.Bl_Code = Me.hfBLCode.Value
+                    mlcAdvReceiptDto.Rpc_Patient = "N"
+                    mlcAdvReceiptDto.Pt_No = Me.txtPatientID.Value.Trim
+                    mlcAdvReceiptDto.Da_Code = ""
 
-                    aasRecceiptDtoAddNew1.Rpn_Deduct = FormatNumber("0", decimalCount)
-                    aasRecceiptDtoAddNew1.Rpn_Copayment = FormatNumber("0", decimalCount)
-                    aasRecceiptDtoAddNew1.Rpn_CopaymentPer = FormatNumber("0", decimalCount)
-                    aasRecceiptDtoAddNew1.Rpc_Scheme = receiptHeaderDto.Rpc_Scheme
+                    mlcAdvReceiptDto.Rpn_Deduct = FormatNumber("0", decimalCount)
+                    mlcAdvReceiptDto.Rpn_Copayment = FormatNumber("0", decimalCount)
+                    mlcAdvReceiptDto.Rpn_CopaymentPer = FormatNumber("0", decimalCount)
+                    mlcAdvReceiptDto.Rpc_Scheme = receiptHeaderDto.Rpc_Scheme
 
 
-                    aasRecceiptDtoAddNew1.Mh_Code = Me.hfmhcode.Value
-                    aasRecceiptDtoAddNew1.Dc_Code = ""
+                    mlcAdvReceiptDto.Mh_Code = Me.hfmhcode.Value
+                    mlcAdvReceiptDto.Dc_Code = ""
 
                     If Not hdnschemecode.Value = "" Then
-                        aasRecceiptDtoAddNew1.Rpc_Scheme = "Y"
+                        mlcAdvReceiptDto.Rpc_Scheme = "Y"
                     Else
-                        aasRecceiptDtoAddNew1.Rpc_Scheme = "N"
+                        mlcAdvReceiptDto.Rpc_Scheme = "N"
                     End If
 
-                    aasRecceiptDtoAddNew1.IsEdited = False
-                    aasRecceiptDtoAddNew1.IsRemoved = False
-                    aasRecceiptDtoAddNew1.IsSaved = False
+                    mlcAdvReceiptDto.IsEdited = False
+                    mlcAdvReceiptDto.IsRemoved = False
+                    mlcAdvReceiptDto.IsSaved = False
 
-                    lstTokenForNewRegstn.Add(aasRecceiptDtoAddNew1)
+                    lstTokenForNewRegstn.Add(mlcAdvReceiptDto)
                     counter = counter + 1
                 End If
                 For ili = 0 To RptRegistration.Items.Count - 1
 
                     Dim rptControlCon As Repeater = RptRegistration
-                    specialseRecceiptDtoAddNew2 = New CANewRegReceiptDto()
-                    specialseRecceiptDtoAddNew2.slno = counter + 1
+                    consultReceiptDto = New CANewRegReceiptDto()
+                    consultReceiptDto.slno = counter + 1
 
                     'conversion date string to date.
 
                     _genfun.ConvertToDate(Me.txtRegDate.Value, billDate, "dd/MM/yyyy")
 
 
-                    specialseRecceiptDtoAddNew2.Rpd_Date = billDate & " " & TimeOfDay.ToString("h:mm:ss tt")
-                    specialseRecceiptDtoAddNew2.Rpc_Cnt = counter
-                    specialseRecceiptDtoAddNew2.Rpc_Cacr = cmbPaymentType.SelectedValue
-                    specialseRecceiptDtoAddNew2.Rpc_Code = "CN"
-                    lspatientscode = (DirectCast(rptControlCon.Items(ili).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value)
-                    specialseRecceiptDtoAddNew2.Do_Code = (DirectCast(rptControlCon.Items(ili).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value)
-                    specialseRecceiptDtoAddNew2.sessioncode = DirectCast(rptControlCon.Items(ili).FindControl("hidSessionCode"), HtmlControls.HtmlInputHidden).Value
-                    specialseRecceiptDtoAddNew2.tokenno = DirectCast(rptControlCon.Items(ili).FindControl("hidToken"), HtmlControls.HtmlInputHidden).Value
+                    consultReceiptDto.Rpd_Date = billDate & " " & TimeOfDay.ToString("h:mm:ss tt")
+                    consultReceiptDto.Rpc_Cnt = counter
+                    consultReceiptDto.Rpc_Cacr = cmbPaymentType.SelectedValue
+                    consultReceiptDto.Rpc_Code = "CN"
+                    consultReceiptDto.Do_Code = (DirectCast(rptControlCon.Items(ili).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value)
+                    consultReceiptDto.sessioncode = DirectCast(rptControlCon.Items(ili).FindControl("hidSessionCode"), HtmlControls.HtmlInputHidden).Value
+                    consultReceiptDto.tokenno = DirectCast(rptControlCon.Items(ili).FindControl("hidToken"), HtmlControls.HtmlInputHidden).Value
                     vis.DoctorCode = DirectCast(rptControl.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
                     receiptHeaderDto.Do_Code = (DirectCast(rptControlCon.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value)
                     If hidNewIns.Value = "Y" Then
-                        specialseRecceiptDtoAddNew2.Pd_Code = con_pd_code
+                        consultReceiptDto.Pd_Code = con_pd_code
                     Else
-                        specialseRecceiptDtoAddNew2.Pd_Code = hfconpdcode.Value
+                        consultReceiptDto.Pd_Code = hfconpdcode.Value
                     End If
 
                     If (DirectCast(rptControlCon.Items(ili).FindControl("hidConsultFee"), HtmlControls.HtmlInputHidden)).Value = "" Then
                         DirectCast(rptControlCon.Items(ili).FindControl("hidConsultFee"), HtmlControls.HtmlInputHidden).Value = "0.00"
                     End If
 
-                    specialseRecceiptDtoAddNew2.Rpn_GroAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidConsultFee"), HtmlControls.HtmlInputHidden)).Value)
+                    consultReceiptDto.Rpn_GroAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidConsultFee"), HtmlControls.HtmlInputHidden)).Value)
                     decTotalAmtAllReceipts = decTotalAmtAllReceipts + Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidConsultFee"), HtmlControls.HtmlInputHidden)).Value)
-                    specialseRecceiptDtoAddNew2.Rpn_DisPerc = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value))
-                    specialseRecceiptDtoAddNew2.Rpn_DisAmt = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                    consultReceiptDto.Rpn_DisPerc = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value))
+                    consultReceiptDto.Rpn_DisAmt = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
                     decTotalDiscAllReceipts = decTotalDiscAllReceipts + Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
-                    specialseRecceiptDtoAddNew2.Rpn_NetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidConsultFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                    consultReceiptDto.Rpn_NetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidConsultFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
                     decTotalNetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidConsultFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
-                    specialseRecceiptDtoAddNew2.Rpn_Refund = FormatNumber("0", decimalCount)
-                    specialseRecceiptDtoAddNew2.Rpc_Cancel = "N"
+                    consultReceiptDto.Rpn_Refund = FormatNumber("0", decimalCount)
+                    consultReceiptDto.Rpc_Cancel = "N"
 
-                    specialseRecceiptDtoAddNew2.UserCode = hfuserCode.Value
-                    specialseRecceiptDtoAddNew2.Bl_Code = Me.hfBLCode.Value
-                    specialseRecceiptDtoAddNew2.Rpc_Patient = "N"
-                    specialseRecceiptDtoAddNew2.Pt_No = Me.txtPatientID.Value.Trim
-                    specialseRecceiptDtoAddNew2.Da_Code = ""
+                    consultReceiptDto.UserCode = hfuserCode.Value
+                    consultReceiptDto.Bl_Code = Me.hfBLCode.Value
+                    consultReceiptDto.Rpc_Patient = "N"
+                    consultReceiptDto.Pt_No = Me.txtPatientID.Value.Trim
+                    consultReceiptDto.Da_Code = ""
 
-                    specialseRecceiptDtoAddNew2.Rpn_Deduct = FormatNumber("0", decimalCount)
-                    specialseRecceiptDtoAddNew2.Rpn_Copayment = FormatNumber("0", decimalCount)
-                    specialseRecceiptDtoAddNew2.Rpn_CopaymentPer = FormatNumber("0", decimalCount)
-                    specialseRecceiptDtoAddNew2.Rpc_Scheme = receiptHeaderDto.Rpc_Scheme
+                    consultReceiptDto.Rpn_Deduct = FormatNumber("0", decimalCount)
+                    consultReceiptDto.Rpn_Copayment = FormatNumber("0", decimalCount)
+                    consultReceiptDto.Rpn_CopaymentPer = FormatNumber("0", decimalCount)
+                    consultReceiptDto.Rpc_Scheme = receiptHeaderDto.Rpc_Scheme
 
 
-                    specialseRecceiptDtoAddNew2.Mh_Code = Me.hfmhcode.Value
-                    specialseRecceiptDtoAddNew2.Dc_Code = ""
+                    consultReceiptDto.Mh_Code = Me.hfmhcode.Value
+                    consultReceiptDto.Dc_Code = ""
 
                     If Not hdnschemecode.Value = "" Then
-                        specialseRecceiptDtoAddNew2.Rpc_Scheme = "Y"
+                        consultReceiptDto.Rpc_Scheme = "Y"
                     Else
-                        specialseRecceiptDtoAddNew2.Rpc_Scheme = "N"
+                        consultReceiptDto.Rpc_Scheme = "N"
                     End If
                     If hfmenu.Value = "R" Then
 
 
-                        specialseRecceiptDtoAddNew2.IsEdited = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidEditd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
-                        specialseRecceiptDtoAddNew2.IsRemoved = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidRemovd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
-                        specialseRecceiptDtoAddNew2.IsSaved = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidSavd"), HtmlControls.HtmlInputHidden)).Value) = 0, False, True)
+                        consultReceiptDto.IsEdited = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidEditd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
+                        consultReceiptDto.IsRemoved = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidRemovd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
+                        consultReceiptDto.IsSaved = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidSavd"), HtmlControls.HtmlInputHidden)).Value) = 0, False, True)
                     Else
-                        specialseRecceiptDtoAddNew2.IsEdited = False
-                        specialseRecceiptDtoAddNew2.IsRemoved = False
-                        specialseRecceiptDtoAddNew2.IsSaved = False
+                        consultReceiptDto.IsEdited = False
+                        consultReceiptDto.IsRemoved = False
+                        consultReceiptDto.IsSaved = False
                     End If
 
-                    If specialseRecceiptDtoAddNew2.IsEdited Then
+                    If consultReceiptDto.IsEdited Then
                         arreditd.Add(1)
                     End If
-                    If specialseRecceiptDtoAddNew2.IsRemoved Then
+                    If consultReceiptDto.IsRemoved Then
                         arrrem.Add(1)
                     End If
-                    If specialseRecceiptDtoAddNew2.IsSaved Then
+                    If consultReceiptDto.IsSaved Then
                         arrsavd.Add(1)
                     End If
 
 
-                    lstTokenForNewRegstn.Add(specialseRecceiptDtoAddNew2)
+                    lstTokenForNewRegstn.Add(consultReceiptDto)
                     counter = counter + 1
 
 
                     If Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value)) > 0 Then
 
-                        aasRecceiptDtoAddNew1 = New CANewRegReceiptDto()
-                        aasRecceiptDtoAddNew1.slno = counter + 1
+                        mlcAdvReceiptDto = New CANewRegReceiptDto()
+                        mlcAdvReceiptDto.slno = counter + 1
 
                         'conversion date string to date.
 
                         _genfun.ConvertToDate(Me.txtRegDate.Value, billDate, "dd/MM/yyyy")
 
 
-                        aasRecceiptDtoAddNew1.Rpd_Date = billDate & " " & TimeOfDay.ToString("h:mm:ss tt")
-                        aasRecceiptDtoAddNew1.Rpc_Cnt = counter
-                        aasRecceiptDtoAddNew1.Rpc_Cacr = cmbPaymentType.SelectedValue
-                        aasRecceiptDtoAddNew1.Rpc_Code = "AD"
-                        aasRecceiptDtoAddNew1.Do_Code = DirectCast(rptControlCon.Items(ili).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
-                        aasRecceiptDtoAddNew1.sessioncode = DirectCast(rptControlCon.Items(ili).FindControl("hidSessionCode"), HtmlControls.HtmlInputHidden).Value
-                        aasRecceiptDtoAddNew1.tokenno = DirectCast(rptControlCon.Items(ili).FindControl("hidToken"), HtmlControls.HtmlInputHidden).Value
+                        mlcAdvReceiptDto.Rpd_Date = billDate & " " & TimeOfDay.ToString("h:mm:ss tt")
+                        mlcAdvReceiptDto.Rpc_Cnt = counter
+                        mlcAdvReceiptDto.Rpc_Cacr = cmbPaymentType.SelectedValue
+                        mlcAdvReceiptDto.Rpc_Code = "AD"
+                        mlcAdvReceiptDto.Do_Code = DirectCast(rptControlCon.Items(ili).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
+                        mlcAdvReceiptDto.sessioncode = DirectCast(rptControlCon.Items(ili).FindControl("hidSessionCode"), HtmlControls.HtmlInputHidden).Value
+                        mlcAdvReceiptDto.tokenno = DirectCast(rptControlCon.Items(ili).FindControl("hidToken"), HtmlControls.HtmlInputHidden).Value
 
                         vis.DoctorCode = DirectCast(rptControl.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
                         receiptHeaderDto.Do_Code = DirectCast(rptControl.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
                         If hidNewIns.Value = "Y" Then
-                            aasRecceiptDtoAddNew1.Pd_Code = adv_pd_code
+                            mlcAdvReceiptDto.Pd_Code = adv_pd_code
                         Else
-                            aasRecceiptDtoAddNew1.Pd_Code = hfadvpdcode.Value
+                            mlcAdvReceiptDto.Pd_Code = hfadvpdcode.Value
                         End If
 
                         If (DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value = "" Then
                             DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden).Value = "0.00"
                         End If
 
-                        aasRecceiptDtoAddNew1.Rpn_GroAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value)
+                        mlcAdvReceiptDto.Rpn_GroAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value)
                         decTotalAmtAllReceipts = decTotalAmtAllReceipts + Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value)
-                        aasRecceiptDtoAddNew1.Rpn_DisPerc = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value))
-                        aasRecceiptDtoAddNew1.Rpn_DisAmt = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                        mlcAdvReceiptDto.Rpn_DisPerc = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value))
+                        mlcAdvReceiptDto.Rpn_DisAmt = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
                         decTotalDiscAllReceipts = decTotalDiscAllReceipts + Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
-                        aasRecceiptDtoAddNew1.Rpn_NetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                        mlcAdvReceiptDto.Rpn_NetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
                         decTotalNetAmt = decTotalNetAmt + (Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidAdvFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value)))
-                        aasRecceiptDtoAddNew1.Rpn_Refund = FormatNumber("0", decimalCount)
-                        aasRecceiptDtoAddNew1.Rpc_Cancel = "N"
+                        mlcAdvReceiptDto.Rpn_Refund = FormatNumber("0", decimalCount)
+                        mlcAdvReceiptDto.Rpc_Cancel = "N"
 
-                        aasRecceiptDtoAddNew1.UserCode = hfuserCode.Value
-                        aasRecceiptDtoAddNew1.Bl_Code = Me.hfBLCode.Value
-                        aasRecceiptDtoAddNew1.Rpc_Patient = "N"
-                        aasRecceiptDtoAddNew1.Pt_No = Me.txtPatientID.Value.Trim
-                        aasRecceiptDtoAddNew1.Da_Code = ""
+                        mlcAdvReceiptDto.UserCode = hfuserCode.Value
+                        mlcAdvReceiptDto.Bl_Code = Me.hfBLCode.Value
+                        mlcAdvReceiptDto.Rpc_Patient = "N"
+                        mlcAdvReceiptDto.Pt_No = Me.txtPatientID.Value.Trim
+                        mlcAdvReceiptDto.Da_Code = ""
 
-                        aasRecceiptDtoAddNew1.Rpn_Deduct = FormatNumber("0", decimalCount)
-                        aasRecceiptDtoAddNew1.Rpn_Copayment = FormatNumber("0", decimalCount)
-                        aasRecceiptDtoAddNew1.Rpn_CopaymentPer = FormatNumber("0", decimalCount)
-                        aasRecceiptDtoAddNew1.Rpc_Scheme = receiptHeaderDto.Rpc_Scheme
+                        mlcAdvReceiptDto.Rpn_Deduct = FormatNumber("0", decimalCount)
+                        mlcAdvReceiptDto.Rpn_Copayment = FormatNumber("0", decimalCount)
+                        mlcAdvReceiptDto.Rpn_CopaymentPer = FormatNumber("0", decimalCount)
+                        mlcAdvReceiptDto.Rpc_Scheme = receiptHeaderDto.Rpc_Scheme
 
 
-                        aasRecceiptDtoAddNew1.Mh_Code = Me.hfmhcode.Value
-                        aasRecceiptDtoAddNew1.Dc_Code = ""
+                        mlcAdvReceiptDto.Mh_Code = Me.hfmhcode.Value
+                        mlcAdvReceiptDto.Dc_Code = ""
 
                         If Not hdnschemecode.Value = "" Then
-                            aasRecceiptDtoAddNew1.Rpc_Scheme = "Y"
+                            mlcAdvReceiptDto.Rpc_Scheme = "Y"
                         Else
-                            aasRecceiptDtoAddNew1.Rpc_Scheme = "N"
+                            mlcAdvReceiptDto.Rpc_Scheme = "N"
                         End If
 
                         lsvalue = DirectCast(rptControlCon.Items(ili).FindControl("hidSavd"), HtmlControls.HtmlInputHidden).Value
@@ -404,117 +402,117 @@ Partial Class Casualty_CANewRegistration
                         If hfmenu.Value = "R" Then
 
 
-                            aasRecceiptDtoAddNew1.IsEdited = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidEditd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
-                            aasRecceiptDtoAddNew1.IsRemoved = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidRemovd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
-                            aasRecceiptDtoAddNew1.IsSaved = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidSavd"), HtmlControls.HtmlInputHidden)).Value) = 0, False, True)
+                            mlcAdvReceiptDto.IsEdited = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidEditd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
+                            mlcAdvReceiptDto.IsRemoved = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidRemovd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
+                            mlcAdvReceiptDto.IsSaved = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidSavd"), HtmlControls.HtmlInputHidden)).Value) = 0, False, True)
                         Else
-                            aasRecceiptDtoAddNew1.IsEdited = False
-                            aasRecceiptDtoAddNew1.IsRemoved = False
-                            aasRecceiptDtoAddNew1.IsSaved = False
+                            mlcAdvReceiptDto.IsEdited = False
+                            mlcAdvReceiptDto.IsRemoved = False
+                            mlcAdvReceiptDto.IsSaved = False
                         End If
 
-                        If aasRecceiptDtoAddNew1.IsEdited Then
+                        If mlcAdvReceiptDto.IsEdited Then
                             arreditd.Add(1)
                         End If
-                        If aasRecceiptDtoAddNew1.IsRemoved Then
+                        If mlcAdvReceiptDto.IsRemoved Then
                             arrrem.Add(1)
                         End If
-                        If aasRecceiptDtoAddNew1.IsSaved Then
+                        If mlcAdvReceiptDto.IsSaved Then
                             arrsavd.Add(1)
                         End If
 
-                        lstTokenForNewRegstn.Add(aasRecceiptDtoAddNew1)
+                        lstTokenForNewRegstn.Add(mlcAdvReceiptDto)
                         counter = counter + 1
                     End If
 
                     If Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value)) > 0 Then
 
-                        aasRecceiptDtoAddNew2 = New CANewRegReceiptDto()
-                        aasRecceiptDtoAddNew2.slno = counter + 1
+                        splReceiptDto = New CANewRegReceiptDto()
+                        splReceiptDto.slno = counter + 1
 
                         'conversion date string to date.
 
                         _genfun.ConvertToDate(Me.txtRegDate.Value, billDate, "dd/MM/yyyy")
 
 
-                        aasRecceiptDtoAddNew2.Rpd_Date = billDate & " " & TimeOfDay.ToString("h:mm:ss tt")
-                        aasRecceiptDtoAddNew2.Rpc_Cnt = counter
-                        aasRecceiptDtoAddNew2.Rpc_Cacr = cmbPaymentType.SelectedValue
-                        aasRecceiptDtoAddNew2.Rpc_Code = "SP"
+                        splReceiptDto.Rpd_Date = billDate & " " & TimeOfDay.ToString("h:mm:ss tt")
+                        splReceiptDto.Rpc_Cnt = counter
+                        splReceiptDto.Rpc_Cacr = cmbPaymentType.SelectedValue
+                        splReceiptDto.Rpc_Code = "SP"
 
-                        aasRecceiptDtoAddNew2.Do_Code = DirectCast(rptControlCon.Items(ili).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
-                        aasRecceiptDtoAddNew2.sessioncode = DirectCast(rptControlCon.Items(ili).FindControl("hidSessionCode"), HtmlControls.HtmlInputHidden).Value
-                        aasRecceiptDtoAddNew2.tokenno = DirectCast(rptControlCon.Items(ili).FindControl("hidToken"), HtmlControls.HtmlInputHidden).Value
-                        aasRecceiptDtoAddNew2.roomcode = DirectCast(rptControlCon.Items(ili).FindControl("hidConRoomCode"), HtmlControls.HtmlInputHidden).Value
+                        splReceiptDto.Do_Code = DirectCast(rptControlCon.Items(ili).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
+                        splReceiptDto.sessioncode = DirectCast(rptControlCon.Items(ili).FindControl("hidSessionCode"), HtmlControls.HtmlInputHidden).Value
+                        splReceiptDto.tokenno = DirectCast(rptControlCon.Items(ili).FindControl("hidToken"), HtmlControls.HtmlInputHidden).Value
+                        splReceiptDto.roomcode = DirectCast(rptControlCon.Items(ili).FindControl("hidConRoomCode"), HtmlControls.HtmlInputHidden).Value
 
                         vis.DoctorCode = DirectCast(rptControlCon.Items(ili).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
 
                         receiptHeaderDto.Do_Code = DirectCast(rptControlCon.Items(ili).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
                         If hidNewIns.Value = "Y" Then
-                            aasRecceiptDtoAddNew2.Pd_Code = spl_pd_code
+                            splReceiptDto.Pd_Code = spl_pd_code
                         Else
-                            aasRecceiptDtoAddNew2.Pd_Code = hfsplpdcode.Value
+                            splReceiptDto.Pd_Code = hfsplpdcode.Value
                         End If
 
                         If (DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value = "" Then
                             DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden).Value = "0.00"
                         End If
 
-                        aasRecceiptDtoAddNew2.Rpn_GroAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value)
+                        splReceiptDto.Rpn_GroAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value)
                         decTotalAmtAllReceipts = decTotalAmtAllReceipts + Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value)
-                        aasRecceiptDtoAddNew2.Rpn_DisPerc = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value))
-                        aasRecceiptDtoAddNew2.Rpn_DisAmt = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                        splReceiptDto.Rpn_DisPerc = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value))
+                        splReceiptDto.Rpn_DisAmt = Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
                         decTotalDiscAllReceipts = decTotalDiscAllReceipts + Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
-                        aasRecceiptDtoAddNew2.Rpn_NetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                        splReceiptDto.Rpn_NetAmt = Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
                         decTotalNetAmt = decTotalNetAmt + (Convert.ToDecimal((DirectCast(rptControlCon.Items(ili).FindControl("hidSpecialFee"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControlCon.Items(ili).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value)))
-                        aasRecceiptDtoAddNew2.Rpn_Refund = FormatNumber("0", decimalCount)
-                        aasRecceiptDtoAddNew2.Rpc_Cancel = "N"
+                        splReceiptDto.Rpn_Refund = FormatNumber("0", decimalCount)
+                        splReceiptDto.Rpc_Cancel = "N"
 
 
-                        aasRecceiptDtoAddNew2.UserCode = hfuserCode.Value
-                        aasRecceiptDtoAddNew2.Bl_Code = Me.hfBLCode.Value
-                        aasRecceiptDtoAddNew2.Rpc_Patient = "N"
-                        aasRecceiptDtoAddNew2.Pt_No = Me.txtPatientID.Value.Trim
-                        aasRecceiptDtoAddNew2.Da_Code = ""
+                        splReceiptDto.UserCode = hfuserCode.Value
+                        splReceiptDto.Bl_Code = Me.hfBLCode.Value
+                        splReceiptDto.Rpc_Patient = "N"
+                        splReceiptDto.Pt_No = Me.txtPatientID.Value.Trim
+                        splReceiptDto.Da_Code = ""
 
-                        aasRecceiptDtoAddNew2.Rpn_Deduct = FormatNumber("0", decimalCount)
-                        aasRecceiptDtoAddNew2.Rpn_Copayment = FormatNumber("0", decimalCount)
-                        aasRecceiptDtoAddNew2.Rpn_CopaymentPer = FormatNumber("0", decimalCount)
-                        aasRecceiptDtoAddNew2.Rpc_Scheme = receiptHeaderDto.Rpc_Scheme
+                        splReceiptDto.Rpn_Deduct = FormatNumber("0", decimalCount)
+                        splReceiptDto.Rpn_Copayment = FormatNumber("0", decimalCount)
+                        splReceiptDto.Rpn_CopaymentPer = FormatNumber("0", decimalCount)
+                        splReceiptDto.Rpc_Scheme = receiptHeaderDto.Rpc_Scheme
 
 
-                        aasRecceiptDtoAddNew2.Mh_Code = Me.hfmhcode.Value
-                        aasRecceiptDtoAddNew2.Dc_Code = ""
+                        splReceiptDto.Mh_Code = Me.hfmhcode.Value
+                        splReceiptDto.Dc_Code = ""
 
                         If Not hdnschemecode.Value = "" Then
-                            aasRecceiptDtoAddNew2.Rpc_Scheme = "Y"
+                            splReceiptDto.Rpc_Scheme = "Y"
                         Else
-                            aasRecceiptDtoAddNew2.Rpc_Scheme = "N"
+                            splReceiptDto.Rpc_Scheme = "N"
                         End If
 
                         If hfmenu.Value = "R" Then
 
 
-                            aasRecceiptDtoAddNew2.IsEdited = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidEditd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
-                            aasRecceiptDtoAddNew2.IsRemoved = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidRemovd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
-                            aasRecceiptDtoAddNew2.IsSaved = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidSavd"), HtmlControls.HtmlInputHidden)).Value) = 0, False, True)
+                            splReceiptDto.IsEdited = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidEditd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
+                            splReceiptDto.IsRemoved = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidRemovd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
+                            splReceiptDto.IsSaved = IIf(CDbl((DirectCast(rptControlCon.Items(ili).FindControl("hidSavd"), HtmlControls.HtmlInputHidden)).Value) = 0, False, True)
                         Else
-                            aasRecceiptDtoAddNew2.IsEdited = False
-                            aasRecceiptDtoAddNew2.IsRemoved = False
-                            aasRecceiptDtoAddNew2.IsSaved = False
+                            splReceiptDto.IsEdited = False
+                            splReceiptDto.IsRemoved = False
+                            splReceiptDto.IsSaved = False
                         End If
 
-                        If aasRecceiptDtoAddNew2.IsEdited Then
+                        If splReceiptDto.IsEdited Then
                             arreditd.Add(1)
                         End If
-                        If aasRecceiptDtoAddNew2.IsRemoved Then
+                        If splReceiptDto.IsRemoved Then
                             arrrem.Add(1)
                         End If
-                        If aasRecceiptDtoAddNew2.IsSaved Then
+                        If splReceiptDto.IsSaved Then
                             arrsavd.Add(1)
                         End If
 
-                        lstTokenForNewRegstn.Add(aasRecceiptDtoAddNew2)
+                        lstTokenForNewRegstn.Add(splReceiptDto)
                         counter = counter + 1
                     End If
                 Next
@@ -525,64 +523,64 @@ Partial Class Casualty_CANewRegistration
                 decTotalAmtAllReceipts = Nothing
                 decTotOFAmt = Nothing
                 For i = 0 To RptRegistration.Items.Count - 1
-                    specreceipt = New CANewRegReceiptDto()
-                    specreceipt.slno = counter + 1
+                    visitReceiptDto = New CANewRegReceiptDto()
+                    visitReceiptDto.slno = counter + 1
                     _genfun.ConvertToDate(Me.txtRegDate.Value, billDate, "dd/MM/yyyy")
 
-                    specreceipt.Rpd_Date = billDate & " " & TimeOfDay.ToString("h:mm:ss tt")
-                    specreceipt.Rpc_Cnt = counter
-                    specreceipt.Rpc_Cacr = cmbPaymentType.SelectedValue
-                    specreceipt.Rpc_Code = "RG"
+                    visitReceiptDto.Rpd_Date = billDate & " " & TimeOfDay.ToString("h:mm:ss tt")
+                    visitReceiptDto.Rpc_Cnt = counter
+                    visitReceiptDto.Rpc_Cacr = cmbPaymentType.SelectedValue
+                    visitReceiptDto.Rpc_Code = "RG"
 
-                    specreceipt.Do_Code = DirectCast(rptControl1.Items(i).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
-                    specreceipt.sessioncode = DirectCast(rptControl1.Items(i).FindControl("hidSessionCode"), HtmlControls.HtmlInputHidden).Value
-                    specreceipt.tokenno = DirectCast(rptControl1.Items(i).FindControl("hidToken"), HtmlControls.HtmlInputHidden).Value
-                    specreceipt.roomcode = DirectCast(rptControl1.Items(i).FindControl("hidConRoomCode"), HtmlControls.HtmlInputHidden).Value
+                    visitReceiptDto.Do_Code = DirectCast(rptControl1.Items(i).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
+                    visitReceiptDto.sessioncode = DirectCast(rptControl1.Items(i).FindControl("hidSessionCode"), HtmlControls.HtmlInputHidden).Value
+                    visitReceiptDto.tokenno = DirectCast(rptControl1.Items(i).FindControl("hidToken"), HtmlControls.HtmlInputHidden).Value
+                    visitReceiptDto.roomcode = DirectCast(rptControl1.Items(i).FindControl("hidConRoomCode"), HtmlControls.HtmlInputHidden).Value
                     vis.DoctorCode = DirectCast(rptControl1.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
 
                     receiptHeaderDto.Do_Code = DirectCast(rptControl1.Items(0).FindControl("hidDoCode"), HtmlControls.HtmlInputHidden).Value
                     If hidNewIns.Value = "Y" Then
-                        specreceipt.Pd_Code = reg_pd_code
+                        visitReceiptDto.Pd_Code = reg_pd_code
                     Else
-                        specreceipt.Pd_Code = hfregpdcode.Value
+                        visitReceiptDto.Pd_Code = hfregpdcode.Value
                     End If
 
                     If txtRegRenewalAmt.Value = "" Then
                         txtRegRenewalAmt.Value = "0"
                     End If
-                    specreceipt.Rpn_GroAmt = Convert.ToDecimal(txtRegRenewalAmt.Value)
+                    visitReceiptDto.Rpn_GroAmt = Convert.ToDecimal(txtRegRenewalAmt.Value)
                     decTotOFAmt = Convert.ToDecimal((DirectCast(rptControl1.Items(i).FindControl("hidAmount"), HtmlControls.HtmlInputHidden)).Value)
                     decTotalAmtAllReceipts = decTotalAmtAllReceipts + (Convert.ToDecimal((DirectCast(rptControl1.Items(i).FindControl("hidAmount"), HtmlControls.HtmlInputHidden)).Value))
 
 
-                    specreceipt.Rpn_DisPerc = Convert.ToDecimal(IIf((DirectCast(rptControl1.Items(i).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControl1.Items(i).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value))
-                    specreceipt.Rpn_DisAmt = Convert.ToDecimal(IIf((DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
+                    visitReceiptDto.Rpn_DisPerc = Convert.ToDecimal(IIf((DirectCast(rptControl1.Items(i).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControl1.Items(i).FindControl("hidDisPerc"), HtmlControls.HtmlInputHidden)).Value))
+                    visitReceiptDto.Rpn_DisAmt = Convert.ToDecimal(IIf((DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
                     decTotalDiscAllReceipts = decTotalDiscAllReceipts + Convert.ToDecimal(IIf((DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
-                    specreceipt.Rpn_NetAmt = FormatNumber(Convert.ToDecimal((specreceipt.Rpn_GroAmt - specreceipt.Rpn_DisAmt)), decimalCount, , , TriState.False).ToString.Replace(",", "")
+                    visitReceiptDto.Rpn_NetAmt = FormatNumber(visitReceiptDto.Rpn_GroAmt - visitReceiptDto.Rpn_DisAmt, decimalCount, , , TriState.False).Replace(",", "")
                     decTotalNetAmt = Convert.ToDecimal((DirectCast(rptControl1.Items(i).FindControl("hidAmount"), HtmlControls.HtmlInputHidden)).Value) - Convert.ToDecimal(IIf((DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value = "", "0", (DirectCast(rptControl1.Items(i).FindControl("hidDisAmt"), HtmlControls.HtmlInputHidden)).Value))
-                    specreceipt.Rpn_Refund = FormatNumber("0", decimalCount)
-                    specreceipt.Rpc_Cancel = "N"
+                    visitReceiptDto.Rpn_Refund = FormatNumber("0", decimalCount)
+                    visitReceiptDto.Rpc_Cancel = "N"
 
 
-                    specreceipt.UserCode = hfuserCode.Value
-                    specreceipt.Bl_Code = Me.hfBLCode.Value
-                    specreceipt.Rpc_Patient = "N"
-                    specreceipt.Pt_No = Me.txtPatientID.Value.Trim
-                    specreceipt.Da_Code = ""
+                    visitReceiptDto.UserCode = hfuserCode.Value
+                    visitReceiptDto.Bl_Code = Me.hfBLCode.Value
+                    visitReceiptDto.Rpc_Patient = "N"
+                    visitReceiptDto.Pt_No = Me.txtPatientID.Value.Trim
+                    visitReceiptDto.Da_Code = ""
 
-                    specreceipt.Rpn_Deduct = FormatNumber("0", decimalCount)
-                    specreceipt.Rpn_Copayment = FormatNumber("0", decimalCount)
-                    specreceipt.Rpn_CopaymentPer = FormatNumber("0", decimalCount)
-                    specreceipt.Rpc_Scheme = receiptHeaderDto.Rpc_Scheme
+                    visitReceiptDto.Rpn_Deduct = FormatNumber("0", decimalCount)
+                    visitReceiptDto.Rpn_Copayment = FormatNumber("0", decimalCount)
+                    visitReceiptDto.Rpn_CopaymentPer = FormatNumber("0", decimalCount)
+                    visitReceiptDto.Rpc_Scheme = receiptHeaderDto.Rpc_Scheme
 
-                    specreceipt.Mh_Code = hfmhcode.Value
-                    specreceipt.Dc_Code = ""
+                    visitReceiptDto.Mh_Code = hfmhcode.Value
+                    visitReceiptDto.Dc_Code = ""
 
 
                     If Not hdnschemecode.Value = "" Then
-                        specreceipt.Rpc_Scheme = "Y"
+                        visitReceiptDto.Rpc_Scheme = "Y"
                     Else
-                        specreceipt.Rpc_Scheme = "N"
+                        visitReceiptDto.Rpc_Scheme = "N"
                     End If
 
                     If Not hdnapptime.Value = "" Then
@@ -590,26 +588,26 @@ Partial Class Casualty_CANewRegistration
                     End If
 
                     If hfmenu.Value = "R" Then
-                        specreceipt.IsEdited = IIf(CDbl((DirectCast(rptControl1.Items(i).FindControl("hidEditd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
-                        specreceipt.IsRemoved = IIf(CDbl((DirectCast(rptControl1.Items(i).FindControl("hidRemovd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
-                        specreceipt.IsSaved = IIf(CDbl((DirectCast(rptControl1.Items(i).FindControl("hidSavd"), HtmlControls.HtmlInputHidden)).Value) = 0, False, True)
+                        visitReceiptDto.IsEdited = IIf(CDbl((DirectCast(rptControl1.Items(i).FindControl("hidEditd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
+                        visitReceiptDto.IsRemoved = IIf(CDbl((DirectCast(rptControl1.Items(i).FindControl("hidRemovd"), HtmlControls.HtmlInputHidden)).Value) = 1, True, False)
+                        visitReceiptDto.IsSaved = IIf(CDbl((DirectCast(rptControl1.Items(i).FindControl("hidSavd"), HtmlControls.HtmlInputHidden)).Value) = 0, False, True)
                     Else
-                        specreceipt.IsEdited = False
-                        specreceipt.IsRemoved = False
-                        specreceipt.IsSaved = False
+                        visitReceiptDto.IsEdited = False
+                        visitReceiptDto.IsRemoved = False
+                        visitReceiptDto.IsSaved = False
                     End If
 
-                    If specreceipt.IsEdited Then
+                    If visitReceiptDto.IsEdited Then
                         arreditd.Add(1)
                     End If
-                    If specreceipt.IsRemoved Then
+                    If visitReceiptDto.IsRemoved Then
                         arrrem.Add(1)
                     End If
-                    If specreceipt.IsSaved Then
+                    If visitReceiptDto.IsSaved Then
                         arrsavd.Add(1)
                     End If
 
-                    lsreceiptlist.Add(specreceipt)
+                    lsreceiptlist.Add(visitReceiptDto)
                     counter = counter + 1
                 Next
                 rptControl1 = Nothing
@@ -666,15 +664,15 @@ Partial Class Casualty_CANewRegistration
             vis.vsc_Module = "CA"
             vis.vsc_InHouse = "N"
             vis.VSC_WHOBROUGHT = txtWhoBrought.Value
-            If sparesteracc.Length > 0 Then
+            If lsinsuranceno.Length > 0 Then
 
                 vis.NewInsurance = False
-                vis.InsuranceNo = sparesteracc
-                vis.SchemeCode = spescirty
+                vis.InsuranceNo = lsinsuranceno
+                vis.SchemeCode = lsschemecode
 
             Else
                 vis.InsuranceNo = ""
-                vis.SchemeCode = spescirty
+                vis.SchemeCode = lsschemecode
             End If
 
             Dim iAptID As String
@@ -711,19 +709,19 @@ Partial Class Casualty_CANewRegistration
 
             dtPatientCode = caNewRegBal.GetPatientCode(Me.hfopdcCode.Value)
 
-            Dim lopbappoint As Decimal = Nothing
-            Dim lsadvfee As Decimal = Nothing
             Dim lsregfee As Decimal = Nothing
+            Dim lsadvfee As Decimal = Nothing
+            Dim lssplfee As Decimal = Nothing
 
             dtOPFees = caNewRegBal.GetOPFeeDetails(Me.hfmhcode.Value)
 
             If dtOPFees.Rows.Count > 0 Then
                 If Not dtOPFees.Rows(0).Item("opn_regfee").ToString = "" Then
-                    lopbappoint = CDec(dtOPFees.Rows(0).Item("opn_regfee").ToString)
+                    lsregfee = CDec(dtOPFees.Rows(0).Item("opn_regfee").ToString)
                 End If
 
                 If Not dtOPFees.Rows(0).Item("opn_splfee").ToString = "" Then
-                    lsregfee = CDec(dtOPFees.Rows(0).Item("opn_splfee").ToString)
+                    lssplfee = CDec(dtOPFees.Rows(0).Item("opn_splfee").ToString)
                 End If
 
                 If Not dtOPFees.Rows(0).Item("opn_advfee").ToString = "" Then

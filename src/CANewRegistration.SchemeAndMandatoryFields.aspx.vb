@@ -30,9 +30,9 @@ Partial Class Casualty_CANewRegistration
         ' This local shadows the page-level _genfun, so the field is left as it was.
         Dim _genfun As New GenFunction
         Try
-            Dim Mandatory As New Cylaza.Mediware.CAS.Domain.SettingsBLL
+            Dim settingsBll As New Cylaza.Mediware.CAS.Domain.SettingsBLL
             Dim mdtMandatoryTable As DataTable
-            mdtMandatoryTable = Mandatory.GetMandatoryFieldsForModule("CA")
+            mdtMandatoryTable = settingsBll.GetMandatoryFieldsForModule("CA")
             ' With no mandatory rows, ViewState("Mandatory") is not set and every field keeps the
             ' classes from its markup.
             If mdtMandatoryTable.Rows.Count > 0 Then
