@@ -86,7 +86,6 @@ Partial Class Casualty_CANewRegistration
             Dim docdate As DateTime = Convert.ToDateTime(hfDocDate.Value)
             Dim appDate As DateTime
             Dim isvaliddate As Boolean = DateTime.TryParseExact(docdate.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InstalledUICulture), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture, DateTimeStyles.AdjustToUniversal, appDate)
-            Dim dt As New DataTable
             Dim dtLeaveCheck As New DataTable
             Dim regbal As New EO.CANewRegistrationBLL
 
@@ -107,7 +106,6 @@ Partial Class Casualty_CANewRegistration
             End If
 
             Dim footerdocode As String = ""
-            Dim isdocodeexists As Boolean = False
 
             footerdocode = CType(footControl.FindControl("hidFootDoCode"), HtmlInputHidden).Value
             Dim consultingRoomTable As DataTable = (New EO.CANewRegistrationBLL).GetDoctorsConsultingRoom(appDate, hfopdcCode.Value, "", footerdocode)
@@ -145,10 +143,8 @@ Partial Class Casualty_CANewRegistration
 
     Private Function GenerateToken(ByVal docdate As DateTime, ByVal docode As String, ByVal sessioncode As String, ByVal mhcode As String) As Integer
         Dim visitBAL As New EO.VisitBLL
-        Dim doctorbal As New EO.DoctorBLL
         Dim TokenTable As New DataTable
         Dim TokenBlockTable As New DataTable
-        Dim appsetting As New AppSettings
         Dim newregbal As New EO.CANewRegistrationBLL
         Try
             token = "0"
@@ -232,9 +228,6 @@ Partial Class Casualty_CANewRegistration
 
 
     Protected Sub btDoctor_ServerClick(ByVal sender As Object, ByVal e As EventArgs) Handles btDoctor.ServerClick
-        Dim doctorbal As New EO.DoctorBLL
-        Dim dt As New DataTable
-        Dim appsetting As New AppSettings
         Dim regbal As New EO.CANewRegistrationBLL
         Dim TotalAmt As Decimal
         Dim consultfee As Decimal = 0

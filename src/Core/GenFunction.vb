@@ -52,7 +52,7 @@ Namespace Cylaza.Mediware.CAS.Core
     End Class
 
     ''' <summary>
-    ''' Application settings object the page creates; the page reads none of its members.
+    ''' Application settings object the page declares; the page reads none of its members.
     ''' </summary>
     Public Class AppSettings
     End Class
